@@ -181,7 +181,7 @@ Partial Public Class frmEntry
             ' The ID is read on the UI thread before the thread starts, so the print thread only
             ' gets the integer and never touches the grid.
             Dim invoiceID As Integer = Integer.Parse(dgvData.Rows(e.RowIndex).Cells("colID").Value.ToString())
-            Dim thread As New Threading.Thread(Sub() printSingleInvoideWithoutAnswer(invoiceID))
+            Dim thread As New Threading.Thread(Sub() PrintBarcode(invoiceID))
             thread.Start()
         ElseIf e.ColumnIndex = 10 And e.RowIndex > -1 Then 'edit
             Dim newRow As DAL2.InvoicesRow

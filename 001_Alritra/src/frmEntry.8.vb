@@ -10,12 +10,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Calling this changes the Windows default printer for the user, not just for this program.
-    ''' The change stays after the program exits. Failure comes back as a False return value, not an
-    ''' exception.
-    ''' </summary>
-    Friend Declare Auto Function SetDefaultPrinter Lib "winspool.drv" (ByVal printerName As String) As Boolean
 
 
     Private Sub btnPrintManifest_Click(sender As Object, e As EventArgs) Handles btnPrintManifest.Click

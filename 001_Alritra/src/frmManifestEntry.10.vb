@@ -14,10 +14,10 @@ Partial Public Class frmManifestEntry
         ' font is read from the Font folder beside the executable, and CreateFont throws if that
         ' file is absent.
         Dim bf As BaseFont = BaseFont.CreateFont(FontPAth, BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
-        Dim FFont As Font = New Font(bf, 10, Font.NORMAL, BaseColor.BLACK)
+        Dim FFont As Font = New Font(bf, 10, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
         ' The blank signature cells use this 0.1-point font with padding 25. The placeholder text
         ' becomes invisible and each box is about 50 points tall.
-        Dim FFont2 As Font = New Font(bf, 0.1, Font.NORMAL, BaseColor.BLACK)
+        Dim FFont2 As Font = New Font(bf, 0.1, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
         Dim pdfTable As PdfPTable = New PdfPTable(2)
         pdfTable.WidthPercentage = 100
         pdfTable.SpacingAfter = 3.0F
@@ -56,7 +56,7 @@ Partial Public Class frmManifestEntry
         Dim RelPath As String = Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
         Dim FontPAth = RelPath + "/Font/TAHOMA.TTF"
         Dim bf As BaseFont = BaseFont.CreateFont(FontPAth, BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
-        Dim FFont As Font = New Font(bf, 8, Font.NORMAL, BaseColor.BLACK)
+        Dim FFont As Font = New Font(bf, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
         Dim counter As Integer = 1
         ' There must be exactly seven relative widths to match PdfPTable(7), or SetWidths throws.
         ' They sum to 105, so the customer column gets 27/105, about 26% of the page width.
@@ -199,7 +199,7 @@ Partial Public Class frmManifestEntry
         Dim FontPAth = RelPath + "/Font/TAHOMA.TTF"
         Dim bf As BaseFont = BaseFont.CreateFont(FontPAth, BaseFont.IDENTITY_H, BaseFont.EMBEDDED)
 
-        Dim FFont As Font = New Font(bf, 8, Font.NORMAL, BaseColor.BLACK)
+        Dim FFont As Font = New Font(bf, 8, iTextSharp.text.Font.NORMAL, BaseColor.BLACK)
         ' The five widths sum to 99, and the note row below spans all five with Colspan 5.
         Dim widths As Single() = New Single(4) {25.0F, 25.0F, 25.0F, 12.0F, 12.0F}
         Dim pdfTable As PdfPTable = New PdfPTable(5)

@@ -86,8 +86,10 @@ Partial Public Class frmManifestEntry
             Dim BarCodeNo As String = obj.Barcode.ToString()
             Dim RandomNo As String = RandomNumber(9999999).ToString()
             ' The random suffix gives reprints of the same barcode a new file name instead of
-            ' reusing the earlier one. The Labels folder on C: must already exist, or creating the
-            ' document fails and the outer handler reports it.
+            ' reusing the earlier one. The document is saved into the Labels folder.
+            If Not Directory.Exists("C:/Labels/") Then
+                Directory.CreateDirectory("C:/Labels/")
+            End If
             Dim DocumentX As DocX = DocX.Create("C:/Labels/Label_" & BarCodeNo + RandomNo + ".doc", DocumentTypes.Document)
             DocumentX.PageLayout.Orientation = Orientation.Portrait
             ' The value of settings row 7 picks the taller 8-row layout, which adds the route and

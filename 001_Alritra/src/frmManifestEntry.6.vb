@@ -282,7 +282,7 @@ Partial Public Class frmManifestEntry
             ' Printing runs on its own thread, so the form resets and requests the next barcode
             ' without waiting for the printer.
             Dim objThread As New Thread(Sub()
-                                            PrintBarcode(obl)
+                                            PrintBarcodeOffline(obl.Barcode)
                                         End Sub)
 
             objThread.Start()
@@ -401,6 +401,9 @@ Partial Public Class frmManifestEntry
     End Sub
 
     Private Sub frmManifestEntry_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Later service calls on this form use these credentials from frmMain.
+        UserName = frmMain.UserName
+        Password = frmMain.Password
 
         txtManifestDate.Text = Today.Date.ToString("dd/MM/yyyy")
 
@@ -483,17 +486,13 @@ Partial Public Class frmManifestEntry
         Catch ex As Exception
         End Try
 
-        ' Later service calls on this form use these credentials from frmMain.
-        UserName = frmMain.UserName
-        Password = frmMain.Password
-
     End Sub
 
     ''' <summary>
     ''' This is the same reset as after adding a line, followed by a new barcode. Keep both lists of
     ''' cleared fields in step.
     ''' </summary>
-    Private Sub btnNewManifestDetails_Click(sender As Object, e As EventArgs) Handles btnNewManifestDetails.Click
+    Private Sub btnNewManifestDetails_Click(sender As Object, e As EventArgs) Handles btnNewManifestDetails.Click, btnClear.Click
 
         lblManifestDetailsID.Text = ""
         txtBarcode.Text = ""
@@ -730,6 +729,10 @@ Partial Public Class frmManifestEntry
         Catch ex As Exception
 
         End Try
+    End Sub
+
+    Private Sub btnRefreshBarcode_Click(sender As Object, e As EventArgs) Handles btnRefreshBarcode.Click
+        GetNewBarcode()
     End Sub
 
     Private Sub Label7_Click(sender As Object, e As EventArgs) Handles Label7.Click

@@ -14,10 +14,6 @@ Imports Xceed.Words.NET
 Partial Public Class frmManifestEntry
     Inherits System.Windows.Forms.Form
 
-    <DllImport("winspool.drv", CharSet:=CharSet.Auto, SetLastError:=True)>
-    Friend Shared Function SetDefaultPrinter(ByVal printerName As String) As Boolean
-    End Function
-
     ''' <summary>
     ''' Prints every package in the shown manifest into one Word file under C:/Labels, then prints
     ''' that file. Per package it makes PackagePeices + ExtraBarcode labels, plus two more when the

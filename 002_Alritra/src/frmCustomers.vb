@@ -169,6 +169,12 @@ Public Class frmCustomers
         End If
     End Sub
 
+    Private Sub txtCustomerNameFilter_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCustomerNameFilter.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            fillCustomers()
+        End If
+    End Sub
+
     Private Sub btnSearch_KeyDown(sender As Object, e As KeyEventArgs) Handles btnSearch.KeyDown
         If e.KeyCode = Keys.Enter Then
             fillCustomers()

@@ -27,7 +27,7 @@ Public Class frmMain
     End Sub
     Private Sub CheckForUpdates()
         Dim currentVersion As String = "4"
-        Dim versionUrl As String = "http://203.0.113.10/ZENVARELWin/version.txt"
+        Dim versionUrl As String = System.Configuration.ConfigurationManager.AppSettings("VersionUrl")
 
         Dim latestVersion As String = ""
 

@@ -1,0 +1,19 @@
+''' <summary>
+''' The start of part 002: login, then its main window's load through LocalDatabase.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub LoginOpensMainWindowAndSyncsRoutes()
+        Using app As New TestApp
+            app.Run(Sub()
+                        Dim main As frmMain = app.Login("1002", "5678")
+                        Assert.Equal("مستودع الشفاء", main.lblClientName.Text)
+                        Assert.True(TestApp.WaitFor(Function() app.Query("SELECT * FROM CustomerRoutes").Rows.Count = 1))
+                        Assert.Equal("4|اربد|4|21|IR-04", String.Join("|", app.Query("SELECT RouteID, Name, CustomerIDinTp, CustomerIDinClient, RouteCode FROM CustomerRoutes").Rows(0).ItemArray))
+                        Assert.Equal(8, app.Query("SELECT * FROM Settings").Rows.Count)
+                    End Sub)
+        End Using
+    End Sub
+
+End Class
