@@ -45,6 +45,9 @@ Partial Public Class frmEntry
 
             Dim CourierName As String = "غير محدد"
             Dim path As String = "C:/Labels/Manifest" + number.ToString() + ".pdf"
+            If Not Directory.Exists("C:/Labels/") Then
+                Directory.CreateDirectory("C:/Labels/")
+            End If
             Dim fs As System.IO.FileStream = New System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write)
             ' These margins are replaced by SetMargins before Open, so only the later values
             ' apply.

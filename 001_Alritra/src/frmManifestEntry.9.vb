@@ -304,6 +304,9 @@ Partial Public Class frmManifestEntry
                 courierName = resjSON("ManifestDetailsList")(0)("CourierName")
             End If
 
+            If Not Directory.Exists("C:/Labels/") Then
+                Directory.CreateDirectory("C:/Labels/")
+            End If
             Dim fs As FileStream = New FileStream("C:/Labels/Manifest" + rnd.ToString + ".pdf", FileMode.Create, FileAccess.Write)
 
 

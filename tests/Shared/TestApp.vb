@@ -18,6 +18,7 @@ Public Class TestApp
     Public ReadOnly Service As CourierService.CourierServer
     Public ReadOnly Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
+    Private ReadOnly Dialogs As New Dictionary(Of Type, Action(Of Form))
     Private ReadOnly OldDirectory As String = Environment.CurrentDirectory
     Private Watching As Boolean = True
 
@@ -47,6 +48,23 @@ Public Class TestApp
         Return free
     End Function
 
+    ''' <summary>
+    ''' In-process the program's executable is the test host, so the fonts and logo that the build
+    ''' puts beside the program are put beside the host as well.
+    ''' </summary>
+    Private Shared ReadOnly BesideHost As Boolean = CopyBesideHost("Font", "Images")
+
+    Private Shared Function CopyBesideHost(ParamArray folders() As String) As Boolean
+        For Each name As String In folders
+            Dim target As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), name)
+            Directory.CreateDirectory(target)
+            For Each file As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name))
+                IO.File.Copy(file, Path.Combine(target, Path.GetFileName(file)), True)
+            Next
+        Next
+        Return True
+    End Function
+
     Public Sub New(Optional version As String = "4")
         Directory.CreateDirectory(Folder)
         Dim data As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.json")).Replace("""Version"": ""4""", """Version"": """ & version & """")
@@ -65,6 +83,8 @@ Public Class TestApp
     Public Sub Run(steps As Action)
         Dim failure As Exception = Nothing
         Dim ui As New Thread(Sub()
+                                 ' As the program's start does (My Project/Application.Designer.vb).
+                                 WindowsFormsSynchronizationContext.AutoInstall = False
                                  Try
                                      steps()
                                  Catch ex As Exception
@@ -105,13 +125,57 @@ Public Class TestApp
         Return Application.OpenForms.OfType(Of frmMain)().SingleOrDefault()
     End Function
 
+    ''' <summary>The courier service as the programs call it.</summary>
+    Public ReadOnly Property Web As ws.wsAccessSoapClient
+        Get
+            Return New ws.wsAccessSoapClient
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Reads the local database, after the program's own data layer has made it.
+    ''' </summary>
     Public Function Query(sql As String) As DataTable
+        Call New DAL2TableAdapters.SettingsTableAdapter().GetData()
         Dim table As New DataTable
         Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Folder, "Alritra.db")), cmd As New Mono.Data.Sqlite.SqliteCommand(sql, con)
             con.Open()
             table.Load(cmd.ExecuteReader())
         End Using
         Return table
+    End Function
+
+    ''' <summary>
+    ''' What the user does in a dialog of this type when the program opens one; it runs on the
+    ''' dialog's own thread.
+    ''' </summary>
+    Public Sub OnDialog(Of T As Form)(steps As Action(Of T))
+        SyncLock Dialogs
+            Dialogs(GetType(T)) = Sub(f) steps(CType(f, T))
+        End SyncLock
+    End Sub
+
+    Public Sub Execute(sql As String)
+        Query(sql & "; SELECT 1")
+    End Sub
+
+    ''' <summary>
+    ''' The jobs that reached a stand-in printer's folder from this test: those named after a file
+    ''' the program wrote into this test's C:/Labels folder.
+    ''' </summary>
+    Public Function PrintedJobs(printer As String) As List(Of String)
+        Dim folder As String = Path.Combine(If(Environment.GetEnvironmentVariable("ALRITRA_PRINT_DIR"), "/tmp/alritra-printers"), printer)
+        Dim labels As String = Path.Combine(Me.Folder, "C:", "Labels")
+        If Not Directory.Exists(folder) OrElse Not Directory.Exists(labels) Then Return New List(Of String)
+        Dim names = Directory.GetFiles(labels).Select(Function(f) Path.GetFileName(f)).ToList()
+        Return Directory.GetFiles(folder).Where(Function(job) names.Any(Function(n) job.EndsWith("-" & n))).ToList()
+    End Function
+
+    ''' <summary>The CUPS default printer, as lpstat reports it.</summary>
+    Public Shared Function DefaultPrinter() As String
+        Using lpstat = Process.Start(New ProcessStartInfo("lpstat", "-d") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return lpstat.StandardOutput.ReadToEnd()
+        End Using
     End Function
 
     Private Sub AnswerMessageBoxes()
@@ -127,9 +191,14 @@ Public Class TestApp
                         End SyncLock
                         Dim result As DialogResult = Answer
                         f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = result))
+                    ElseIf Dialogs.ContainsKey(f.GetType()) AndAlso f.Visible AndAlso Not Equals(f.Tag, "answered") Then
+                        f.Tag = "answered"
+                        Dim steps As Action(Of Form) = Dialogs(f.GetType())
+                        f.BeginInvoke(New MethodInvoker(Sub() steps(f)))
                     End If
                 Next
-            Catch ex As InvalidOperationException
+            Catch ex As Exception
+                Console.WriteLine("message box watcher: " & ex.Message)
             End Try
             Thread.Sleep(50)
         Loop
@@ -141,3 +210,20 @@ Public Class TestApp
         Environment.CurrentDirectory = OldDirectory
     End Sub
 End Class
+
+''' <summary>
+''' Raises a control's event the way a user's action does, through its protected On... method.
+''' </summary>
+Public Module UserActions
+    Public Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    Public Sub ClickCell(grid As DataGridView, column As Integer, row As Integer)
+        Raise(grid, "OnCellContentClick", New DataGridViewCellEventArgs(column, row))
+    End Sub
+
+    Public Sub PressKey(target As Control, key As Keys)
+        Raise(target, "OnKeyDown", New KeyEventArgs(key))
+    End Sub
+End Module

@@ -13,6 +13,10 @@ Namespace My
             Me.EnableVisualStyles = True
             Me.SaveMySettingsOnExit = True
             Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+            ' Under Mono a service call made on the window thread can be held up for the whole
+            ' timeout when the web client's continuations wait for that (blocked) thread's WinForms
+            ' context; without it they run on the thread pool.
+            Global.System.Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = False
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>
