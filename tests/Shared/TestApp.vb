@@ -220,6 +220,7 @@ Public Module UserActions
     End Sub
 
     Public Sub ClickCell(grid As DataGridView, column As Integer, row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
         Raise(grid, "OnCellContentClick", New DataGridViewCellEventArgs(column, row))
     End Sub
 
