@@ -16,4 +16,21 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MenusRefuseWithoutPermissionAndExitEnds()
+        Using app As New TestApp
+            app.Run(Sub()
+                        Dim main = app.Login("1002", "5678")
+                        main.tsmiCustomers.PerformClick()
+                        main.tsmBarcode.PerformClick()
+                        main.tsmiPrintingSettings.PerformClick()
+                        Assert.Empty(Application.OpenForms.OfType(Of frmCustomers)())
+                        main.menuExit.PerformClick()
+                        Assert.Empty(Application.OpenForms.OfType(Of frmLogin)())
+                    End Sub)
+            Assert.Equal(3, app.Messages.Count)
+            Assert.All(app.Messages, Sub(m) Assert.Equal("ليس لديك الصلاحية الكافية لدخول هذه الشاشة", m))
+        End Using
+    End Sub
+
 End Class

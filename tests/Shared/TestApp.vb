@@ -18,7 +18,7 @@ Public Class TestApp
     Public ReadOnly Service As CourierService.CourierServer
     Public ReadOnly Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
-    Private ReadOnly Dialogs As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly OldDirectory As String = Environment.CurrentDirectory
     Private Watching As Boolean = True
 
@@ -102,6 +102,20 @@ Public Class TestApp
     End Sub
 
     ''' <summary>
+    ''' Runs a test whose program ends itself (Application.Exit) in an application domain of its
+    ''' own, so that the forms of the tests after it are not ended too.
+    ''' </summary>
+    Public Shared Sub InOwnDomain(test As CrossAppDomainDelegate)
+        Dim setup As New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile}
+        Dim domain As AppDomain = AppDomain.CreateDomain("own", Nothing, setup)
+        Try
+            domain.DoCallBack(test)
+        Finally
+            AppDomain.Unload(domain)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Lets the forms handle their pending events until the condition holds, for work that the
     ''' program does on threads of its own.
     ''' </summary>
@@ -151,7 +165,20 @@ Public Class TestApp
     ''' </summary>
     Public Sub OnDialog(Of T As Form)(steps As Action(Of T))
         SyncLock Dialogs
-            Dialogs(GetType(T)) = Sub(f) steps(CType(f, T))
+            Dialogs(GetType(T).FullName) = Sub(f) steps(CType(f, T))
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' In the next open-file dialog the user types this path as the file name and clicks Open.
+    ''' </summary>
+    Public Sub OnFileDialog(file As String)
+        SyncLock Dialogs
+            Dialogs("System.Windows.Forms.CommonDialog+DialogForm") =
+                Sub(f)
+                    f.Controls.OfType(Of ComboBox)().Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                    f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
+                End Sub
         End SyncLock
     End Sub
 
@@ -191,9 +218,9 @@ Public Class TestApp
                         End SyncLock
                         Dim result As DialogResult = Answer
                         f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = result))
-                    ElseIf Dialogs.ContainsKey(f.GetType()) AndAlso f.Visible AndAlso Not Equals(f.Tag, "answered") Then
+                    ElseIf Dialogs.ContainsKey(f.GetType().FullName) AndAlso f.Visible AndAlso Not Equals(f.Tag, "answered") Then
                         f.Tag = "answered"
-                        Dim steps As Action(Of Form) = Dialogs(f.GetType())
+                        Dim steps As Action(Of Form) = Dialogs(f.GetType().FullName)
                         f.BeginInvoke(New MethodInvoker(Sub() steps(f)))
                     End If
                 Next
