@@ -82,6 +82,9 @@ Public Class DAL2
                        "SubCustomer", GetType(String),
                        "ClientID", GetType(Integer),
                        "OrderNo", GetType(Integer))
+            ' Rows made in memory (the refund line, the lines loaded at start) set no sub-customer,
+            ' and the label and report code reads it as text.
+            Columns("SubCustomer").DefaultValue = ""
         End Sub
 
         Public Function NewInvoicesRow() As InvoicesRow

@@ -70,13 +70,13 @@ Partial Class frmManifestPopup
         'colPackages
         '
         Me.colPackages.DataPropertyName = "Packages"
-        Me.colPackages.HeaderText = "عدد الطرود"
+        Me.colPackages.HeaderText = "عدد الفواتير"
         Me.colPackages.Name = "colPackages"
         '
         'colPieces
         '
         Me.colPieces.DataPropertyName = "Pieces"
-        Me.colPieces.HeaderText = "عدد القطع"
+        Me.colPieces.HeaderText = "عدد الطرود"
         Me.colPieces.Name = "colPieces"
         '
         'btnSelect

@@ -21,7 +21,7 @@ Partial Public Class CourierServer
     Private NextLineID As Integer = 1
 
     Private Class Manifest
-        Public ID, ManifestNo, ManifestStatusID, Packages, Pieces As Integer
+        Public ID, ManifestNo, ManifestStatusID As Integer
         Public UserName, Notes As String
         Public mDate As Date
     End Class
@@ -131,8 +131,6 @@ Partial Public Class CourierServer
                 Lines.Add(l)
                 Return Json(New With {.Result = New With {.IsDone = True, .Msg = "تمت الاضافة بنجاح", .ID = l.ID}})
             Case "Update_Manifest"
-                m.Packages = CInt(Num(d("Packages")))
-                m.Pieces = CInt(Num(d("Pieces")))
                 m.Notes = Txt(d("Notes"), "")
                 Return Json(New With {.Result = Done("تم تعديل المانفيست بنجاح")})
             Case Else ' CloseManifest
@@ -187,8 +185,6 @@ Partial Public Class CourierServer
         Next
         Dim m = NewManifest(userName)
         m.ManifestStatusID = 2
-        m.Packages = added.Count
-        m.Pieces = added.Sum(Function(x) x.Pieces)
         For Each l In added
             l.ManifestID = m.ID
             l.ID = NextLineID
@@ -263,9 +259,11 @@ Partial Public Class CourierServer
         Return Nothing
     End Function
 
-    Private Shared Function Header(m As Manifest) As Object
+    ''' <summary>The header; Packages counts its lines and Pieces sums their pieces, as the screen only shows them.</summary>
+    Private Function Header(m As Manifest) As Object
+        Dim list = Lines.Where(Function(l) l.ManifestID = m.ID).ToList()
         Return New With {.ID = m.ID, .ManifestNo = m.ManifestNo, .mDate = DayText(m.mDate), .ManifestStatusID = m.ManifestStatusID,
-                         .Packages = m.Packages, .Pieces = m.Pieces, .Notes = m.Notes}
+                         .Packages = list.Count, .Pieces = list.Sum(Function(l) l.Pieces), .Notes = m.Notes}
     End Function
 
     ''' <summary>A row of the manifest grid (frmManifestEntry's DataPropertyNames).</summary>

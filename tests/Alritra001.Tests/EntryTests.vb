@@ -56,15 +56,17 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub RefundAddsAReturnLineBesideTheInvoice()
+    Public Sub RefundAddsAReturnLineBesideTheInvoiceAndBothArePrinted()
         Using app As New TestApp
             Prepare(app)
+            app.Execute("UPDATE Settings SET sValue = 1 WHERE ID = 2; UPDATE PrinterSettings SET pValue = 'BarcodePrinter' WHERE ID = 1")
             app.Run(Sub()
                         Dim form = OpenScreen(app)
                         form.cbRefund.Checked = True
                         AddInvoice(form, "41", "9003", "70", "200000000003")
                         Assert.Equal({"9003|صيدلية الريان|200000000003|0", "9003|صيدلية الريان|200000000003|0"}, Rows(form))
                         Assert.Equal({"1", "0"}, form.dgvData.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(6).Value)))
+                        Assert.True(TestApp.WaitFor(Function() app.PrintedJobs("BarcodePrinter").Count = 2))
                     End Sub)
             Assert.Equal(1, app.Query("SELECT * FROM Invoices").Rows.Count)
         End Using

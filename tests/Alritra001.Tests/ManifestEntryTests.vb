@@ -164,10 +164,9 @@ Public Class ManifestEntryTests
             app.Run(Sub()
                         Dim form = ScreenWithTwoLines(app)
                         form.txtBarcode.Text = "100000000003"
-                        form.txtPackages.Text = "2"
-                        form.txtPieces.Text = "5"
                         form.txtNotes.Text = "باب خلفي"
                         form.btnUpdateManifest.PerformClick()
+                        Assert.Equal("2|2", form.txtPackages.Text & "|" & form.txtPieces.Text)
                         form.btnCloseManifest.PerformClick()
                         Assert.False(form.btnAddManifestDetails.Visible)
                         Assert.True(form.btnPrintManifest.Visible)
@@ -175,7 +174,7 @@ Public Class ManifestEntryTests
                         Assert.Equal("", form.txtInvoiceNo.Text)
                     End Sub)
             Dim header = Manifest(app, "1")
-            Assert.Equal("2|5|باب خلفي|2", String.Join("|", header("Packages"), header("Pieces"), header("Notes"), header("ManifestStatusID")))
+            Assert.Equal("2|2|باب خلفي|2", String.Join("|", header("Packages"), header("Pieces"), header("Notes"), header("ManifestStatusID")))
             Assert.Equal("لا يمكنك تعديل فاتورة جديد لان المنافيست مغلقة", app.Messages.Last())
         End Using
     End Sub
