@@ -88,6 +88,12 @@ Public Class ManifestEntryTests
                         Assert.Equal("100000000001", form.txtBarcode.Text)
                         AddLine(form, "2", form.txtBarcode.Text, "601", "50")
                         Assert.Equal("100000000002", form.txtBarcode.Text)
+                        form.txtCustomerNo.Text = "3"
+                        form.txtBarcode.Text = ""
+                        form.btnRefreshBarcode.PerformClick()
+                        Assert.Equal("100000000002", form.txtBarcode.Text)
+                        form.btnClear.PerformClick()
+                        Assert.Equal("", form.txtCustomerNo.Text)
                         Assert.True(TestApp.WaitFor(Function() app.PrintedJobs("BarcodePrinter").Any(Function(f) f.Contains("100000000001"))))
                     End Sub)
             Dim label As String = Directory.GetFiles(Path.Combine(app.Folder, "C:", "Labels"), "Label_100000000001*").Single()
