@@ -11,7 +11,6 @@ Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
 
-
     Private Sub btnPrintManifest_Click(sender As Object, e As EventArgs) Handles btnPrintManifest.Click
 
         ' The same number names the file that is deleted, written and opened below. All three

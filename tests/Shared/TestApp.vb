@@ -59,7 +59,12 @@ Public Class TestApp
             Dim target As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), name)
             Directory.CreateDirectory(target)
             For Each file As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name))
-                IO.File.Copy(file, Path.Combine(target, Path.GetFileName(file)), True)
+                Dim copy As String = Path.Combine(target, Path.GetFileName(file))
+                ' The other test project may be copying the same file at the same time.
+                Try
+                    If Not IO.File.Exists(copy) OrElse New FileInfo(copy).Length <> New FileInfo(file).Length Then IO.File.Copy(file, copy, True)
+                Catch ex As IOException When IO.File.Exists(copy)
+                End Try
             Next
         Next
         Return True
