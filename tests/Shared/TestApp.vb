@@ -21,6 +21,7 @@ Public Class TestApp
     Private ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly OldDirectory As String = Environment.CurrentDirectory
     Private Watching As Boolean = True
+    Private ReadOnly Started As Date = Now.AddSeconds(-1)
 
     ''' <summary>
     ''' The service's free loopback port, written into this assembly's config for the program's
@@ -70,6 +71,32 @@ Public Class TestApp
         Return True
     End Function
 
+    <System.Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
+    End Function
+
+    <System.Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XCloseDisplay(display As IntPtr) As Integer
+    End Function
+
+    ''' <summary>
+    ''' Waits a little for the X server when it does not answer at once: the forms of the whole
+    ''' test process fail for good if the first of them finds no display.
+    ''' </summary>
+    Private Shared ReadOnly DisplayReady As Boolean = WaitForDisplay()
+
+    Private Shared Function WaitForDisplay() As Boolean
+        For attempt As Integer = 1 To 40
+            Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+            If display <> IntPtr.Zero Then
+                XCloseDisplay(display)
+                Return True
+            End If
+            Thread.Sleep(250)
+        Next
+        Return False
+    End Function
+
     Public Sub New(Optional version As String = "4")
         Directory.CreateDirectory(Folder)
         Dim data As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.json")).Replace("""Version"": ""4""", """Version"": """ & version & """")
@@ -87,22 +114,24 @@ Public Class TestApp
     ''' </summary>
     Public Sub Run(steps As Action)
         Dim failure As Exception = Nothing
+        Dim finished As Boolean = False
         Dim ui As New Thread(Sub()
-                                 ' As the program's start does (My Project/Application.Designer.vb).
-                                 WindowsFormsSynchronizationContext.AutoInstall = False
                                  Try
+                                     ' As the program's start does (My Project/Application.Designer.vb).
+                                     WindowsFormsSynchronizationContext.AutoInstall = False
                                      steps()
                                  Catch ex As Exception
                                      failure = ex
-                                 Finally
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                         f.Dispose()
-                                     Next
                                  End Try
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     f.Dispose()
+                                 Next
+                                 finished = True
                              End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
         If Not ui.Join(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("the form steps did not finish")
+        If Not finished Then Throw New InvalidOperationException("the form steps ended abnormally")
         If failure IsNot Nothing Then Throw New Exception(failure.Message & " | messages: " & String.Join(" / ", Messages), failure)
     End Sub
 
@@ -192,15 +221,16 @@ Public Class TestApp
     End Sub
 
     ''' <summary>
-    ''' The jobs that reached a stand-in printer's folder from this test: those named after a file
-    ''' the program wrote into this test's C:/Labels folder.
+    ''' The jobs that reached a stand-in printer's folder from this test: those since it began named
+    ''' after a file the program wrote into this test's C:/Labels folder (the program's random file
+    ''' names repeat across runs).
     ''' </summary>
     Public Function PrintedJobs(printer As String) As List(Of String)
         Dim folder As String = Path.Combine(If(Environment.GetEnvironmentVariable("ALRITRA_PRINT_DIR"), "/tmp/alritra-printers"), printer)
         Dim labels As String = Path.Combine(Me.Folder, "C:", "Labels")
         If Not Directory.Exists(folder) OrElse Not Directory.Exists(labels) Then Return New List(Of String)
         Dim names = Directory.GetFiles(labels).Select(Function(f) Path.GetFileName(f)).ToList()
-        Return Directory.GetFiles(folder).Where(Function(job) names.Any(Function(n) job.EndsWith("-" & n))).ToList()
+        Return Directory.GetFiles(folder).Where(Function(job) IO.File.GetLastWriteTime(job) >= Started AndAlso names.Any(Function(n) job.EndsWith("-" & n))).ToList()
     End Function
 
     ''' <summary>The CUPS default printer, as lpstat reports it.</summary>
