@@ -1,7 +1,4 @@
-Imports System.Configuration
-Imports System.IO
 Imports System.Reflection
-Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' The typed DataSet of the local database: one typed table and row class per table, filled by
