@@ -148,16 +148,19 @@ Public Class ManifestEntryTests
     Public Sub LineDetailsOpenInTheirOwnWindow()
         Using app As New TestApp
             Dim shown As New List(Of String)
+            Dim closed As Boolean = False
             app.OnDialog(Of frmPackagesDetails)(Sub(details)
                                                      For Each row As DataGridViewRow In details.dgvDetails.Rows
                                                          shown.Add(row.Cells(0).Value & "=" & row.Cells(1).Value)
                                                      Next
                                                      details.Close()
+                                                     closed = True
                                                  End Sub)
             app.Run(Sub()
                         Dim form = ScreenWithTwoLines(app)
                         ClickCell(form.dgvPackages, 10, 1)
-                        Assert.True(TestApp.WaitFor(Function() shown.Count > 0))
+                        ' The dialog runs on the program's own thread: the test ends once it is closed.
+                        Assert.True(TestApp.WaitFor(Function() closed))
                     End Sub)
             Assert.Contains("Barcode=100000000002", shown)
             Assert.Contains("InvoiceNo=502", shown)

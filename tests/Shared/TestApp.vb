@@ -123,7 +123,8 @@ Public Class TestApp
                                  Catch ex As Exception
                                      failure = ex
                                  End Try
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                 ' Only this thread's forms: a dialog the program runs on a thread of its own ends there.
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(open) Not open.InvokeRequired).ToList()
                                      f.Dispose()
                                  Next
                                  finished = True
