@@ -25,12 +25,12 @@ Public Class TestApp
 
     ''' <summary>
     ''' The service's free loopback port, written into this assembly's config for the program's
-    ''' client to read. The local database is the config's relative file name, so each test's
-    ''' working folder holds its own.
+    ''' client to read, with the full path of this test's local database: a thread the program left
+    ''' running in an earlier test then keeps to that test's file.
     ''' </summary>
-    Public ReadOnly Port As Integer = ChoosePort()
+    Public ReadOnly Port As Integer = ChoosePort(Folder)
 
-    Private Shared Function ChoosePort() As Integer
+    Private Shared Function ChoosePort(folder As String) As Integer
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim free As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
@@ -41,6 +41,7 @@ Public Class TestApp
         For Each setting In config.Descendants("add").Where(Function(a) CStr(a.Attribute("key")) = "VersionUrl")
             setting.SetAttributeValue("value", "http://127.0.0.1:" & free & "/ZENVARELWin/version.txt")
         Next
+        config.Descendants("add").Single(Function(a) CStr(a.Attribute("key")) = "LocalDatabase").SetAttributeValue("value", Path.Combine(folder, "Alritra.db"))
         config.Save(file)
         ' The test runner has read the config already, and Mono's RefreshSection does nothing, so
         ' the cached configuration is dropped for the next read to load the file again.
