@@ -230,6 +230,7 @@ Partial Public Class frmEntry
             cbStand.Checked = newRow.Stand
             ' The barcode is kept here so the later update can find the row being edited.
             hfBarcode.Text = newRow.Barcode
+            If AutoGenerateBarcode = False Then txtBarcode.Text = newRow.Barcode
 
             If newRow.SubCustomer.Trim.Length > 0 Then
                 txtCustomerName2.Text = newRow.SubCustomer

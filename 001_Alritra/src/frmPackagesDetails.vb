@@ -13,9 +13,8 @@ Public Class frmPackagesDetails
         {8, "تحصيل"}, {10, "مرتجع"}, {11, "اونلاين"}, {13, "ستاند"}, {14, "ادوية مرصدة"}}
 
     ''' <summary>
-    ''' The grid calls this on a worker thread, so the form runs as a dialog with its own message
-    ''' loop there. Default instances are per thread, so the logged-in user is read from the open
-    ''' main window.
+    ''' The grid calls this on a worker thread. Default instances are per thread, so the logged-in
+    ''' user is read from the open main window.
     ''' </summary>
     Public Sub PackageDetail()
         Try
@@ -29,7 +28,9 @@ Public Class frmPackagesDetails
                 NoteNames.TryGetValue(CInt(note("ManifestDetailsNotesID")), name)
                 dgvDetails.Rows.Add(name, note("nValue").ToString())
             Next
-            ShowDialog()
+            ' Mono's X11 driver deadlocks when a second thread runs a window loop of its own (the
+            ' program froze once the dialog was scrolled), so the dialog runs on the window thread.
+            main.Invoke(Sub() ShowDialog())
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

@@ -179,7 +179,6 @@ Partial Public Class CourierServer
         For Each p As JObject In packages
             Dim l = ReadLine(p)
             Dim problem = CheckLine(l, 0)
-            If problem Is Nothing AndAlso added.Any(Function(x) x.Barcode = l.Barcode) Then problem = "الباركود مكرر: " & l.Barcode
             If problem IsNot Nothing Then Return Fail(problem)
             added.Add(l)
         Next

@@ -131,7 +131,6 @@ Public Class EntryTests
                         ClickCell(form.dgvData, 10, 0)
                         Assert.Equal("9001|100", form.txtInvoiceNo.Text & "|" & form.txtInvoiceTotal.Text)
                         form.txtInvoiceTotal.Text = "130"
-                        form.txtBarcode.Text = "200000000001"
                         form.btnUpdate.PerformClick()
                         Assert.Equal("9001|صيدلية الريان|200000000001|0", Rows(form).Last())
                         ClickCell(form.dgvData, 11, 0)
@@ -139,7 +138,8 @@ Public Class EntryTests
                         form.Close()
                         Assert.Equal({"9001|صيدلية الريان|200000000001|0"}, Rows(OpenScreen(app)))
                     End Sub)
-            Assert.Equal("130", app.Query("SELECT InvoiceTotal FROM Invoices WHERE InvoiceNo = 9001").Rows(0)(0).ToString())
+            ' The barcode typed last was 9002's; the edited invoice keeps its own.
+            Assert.Equal("130|200000000001", String.Join("|", app.Query("SELECT InvoiceTotal, Barcode FROM Invoices WHERE InvoiceNo = 9001").Rows(0).ItemArray))
             Assert.Contains("تم التعديل بنجاح", app.Messages)
         End Using
     End Sub
@@ -228,13 +228,16 @@ Public Class EntryTests
             app.Execute("UPDATE PrinterSettings SET pValue = 'PaperPrinter' WHERE ID = 2")
             app.Run(Sub()
                         Dim form = ScreenWithTwoInvoices(app)
+                        ' A refund adds a return line that repeats its invoice's barcode.
+                        form.cbRefund.Checked = True
+                        AddInvoice(form, "41", "9003", "70", "200000000003")
                         form.btnExport.PerformClick()
                         Assert.Equal(0, form.dgvData.Rows.Count)
                     End Sub)
             Dim manifest = JObject.Parse(app.Web.GetManifests("1001", "1234"))("Manifests").Single()
-            Assert.Equal("5001|2|2", String.Join("|", manifest("ManifestNo"), manifest("Packages"), manifest("ManifestStatusID")))
-            Assert.Equal({"True|0", "True|0"}, app.Query("SELECT IsExported, ClientID FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
-            Assert.Equal("200000000002", app.Query("SELECT CurrentBarcode FROM Barcodes").Rows(0)(0))
+            Assert.Equal("5001|4|2", String.Join("|", manifest("ManifestNo"), manifest("Packages"), manifest("ManifestStatusID")))
+            Assert.Equal({"True|0", "True|0", "True|0"}, app.Query("SELECT IsExported, ClientID FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+            Assert.Equal("200000000003", app.Query("SELECT CurrentBarcode FROM Barcodes").Rows(0)(0))
             Assert.True(New FileInfo(Directory.GetFiles(Path.Combine(app.Folder, "C:", "Labels"), "Manifest*.pdf").Single()).Length > 0)
             Assert.Contains("PaperPrinter", TestApp.DefaultPrinter())
         End Using

@@ -149,7 +149,10 @@ Public Class ManifestEntryTests
         Using app As New TestApp
             Dim shown As New List(Of String)
             Dim closed As Boolean = False
+            Dim onWindowThread As Boolean = False
+            Dim form As frmManifestEntry = Nothing
             app.OnDialog(Of frmPackagesDetails)(Sub(details)
+                                                     onWindowThread = Not form.InvokeRequired
                                                      For Each row As DataGridViewRow In details.dgvDetails.Rows
                                                          shown.Add(row.Cells(0).Value & "=" & row.Cells(1).Value)
                                                      Next
@@ -157,11 +160,12 @@ Public Class ManifestEntryTests
                                                      closed = True
                                                  End Sub)
             app.Run(Sub()
-                        Dim form = ScreenWithTwoLines(app)
+                        form = ScreenWithTwoLines(app)
                         ClickCell(form.dgvPackages, 10, 1)
-                        ' The dialog runs on the program's own thread: the test ends once it is closed.
                         Assert.True(TestApp.WaitFor(Function() closed))
                     End Sub)
+            ' A second thread's window loop freezes Mono's X11 driver, so the dialog runs on the window thread.
+            Assert.True(onWindowThread)
             Assert.Contains("Barcode=100000000002", shown)
             Assert.Contains("InvoiceNo=502", shown)
         End Using
