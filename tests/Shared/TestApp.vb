@@ -76,23 +76,17 @@ Public Class TestApp
     Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
     End Function
 
-    <System.Runtime.InteropServices.DllImport("libX11.so.6")>
-    Private Shared Function XCloseDisplay(display As IntPtr) As Integer
-    End Function
-
     ''' <summary>
     ''' Waits a little for the X server when it does not answer at once: the forms of the whole
-    ''' test process fail for good if the first of them finds no display.
+    ''' test process fail for good if the first of them finds no display. The connection stays
+    ''' open, as an X server resets when its last client leaves and refuses connections meanwhile.
     ''' </summary>
     Private Shared ReadOnly DisplayReady As Boolean = WaitForDisplay()
 
     Private Shared Function WaitForDisplay() As Boolean
         For attempt As Integer = 1 To 40
             Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
-            If display <> IntPtr.Zero Then
-                XCloseDisplay(display)
-                Return True
-            End If
+            If display <> IntPtr.Zero Then Return True
             Thread.Sleep(250)
         Next
         Return False
