@@ -83,13 +83,14 @@ Namespace DAL2TableAdapters
         Public Function Update_By_InvoiceNo(CustomerName As String, CustomerID As Integer, InvoiceDate As Date, Cash As Boolean, CashVal As Decimal, Cheque As Boolean,
                                             ChequeVAl As Decimal, ChequeDate As Date?, InvoiceTotal As Decimal, Collecting As Boolean, CollectingVal As Decimal, Pieces As Integer,
                                             Barcode As String, Stand As Boolean, Receipt As Boolean, Refrigerant As Boolean, IsExported As Boolean, EntryDate As Date,
-                                            IsControled As Boolean, Stamp As Boolean, Online As Boolean, Notes As String, ClientID As Integer, IsFragile As Boolean, IsExtraWeight As Boolean, ExtraWeight As Decimal, IsRefund As Boolean, SubCustomer As String, OrderNo As Integer, Original_InvoiceNo As Integer) As Integer
+                                            IsControled As Boolean, Stamp As Boolean, Online As Boolean, Notes As String, InvoiceNo2 As Integer, InvoiceTotal2 As Decimal, InvoiceNo3 As Integer, InvoiceTotal3 As Decimal,
+                                            InvoiceNo4 As Integer, InvoiceTotal4 As Decimal, ClientID As Integer, IsFragile As Boolean, IsExtraWeight As Boolean, ExtraWeight As Decimal, IsRefund As Boolean, SubCustomer As String, OrderNo As Integer, Original_InvoiceNo As Integer) As Integer
             Return Execute("UPDATE Invoices SET CustomerName = ?, CustomerID = ?, InvoiceDate = ?, Cash = ?, CashVal = ?, Cheque = ?, ChequeVAl = ?, ChequeDate = ?, InvoiceTotal = ?, Collecting = ?, " &
                            "CollectingVal = ?, Pieces = ?, Barcode = ?, Stand = ?, Receipt = ?, Refrigerant = ?, IsExported = ?, EntryDate = ?, IsControled = ?, Stamp = ?, Online = ?, Notes = ?, " &
-                           "ClientID = ?, IsFragile = ?, IsExtraWeight = ?, ExtraWeight = ?, IsRefund = ?, SubCustomer = ?, OrderNo = ? WHERE InvoiceNo = ?",
+                           "InvoiceNo2 = ?, InvoiceTotal2 = ?, InvoiceNo3 = ?, InvoiceTotal3 = ?, InvoiceNo4 = ?, InvoiceTotal4 = ?, ClientID = ?, IsFragile = ?, IsExtraWeight = ?, ExtraWeight = ?, IsRefund = ?, SubCustomer = ?, OrderNo = ? WHERE InvoiceNo = ?",
                            CustomerName, CustomerID, InvoiceDate, Cash, CashVal, Cheque, ChequeVAl, ChequeDate, InvoiceTotal, Collecting,
                            CollectingVal, Pieces, Barcode, Stand, Receipt, Refrigerant, IsExported, EntryDate, IsControled, Stamp, Online, Notes,
-                           ClientID, IsFragile, IsExtraWeight, ExtraWeight, IsRefund, SubCustomer, OrderNo, Original_InvoiceNo)
+                           InvoiceNo2, InvoiceTotal2, InvoiceNo3, InvoiceTotal3, InvoiceNo4, InvoiceTotal4, ClientID, IsFragile, IsExtraWeight, ExtraWeight, IsRefund, SubCustomer, OrderNo, Original_InvoiceNo)
         End Function
 
         Public Function Update_ClientID_InvoiceNo(ClientID As Integer, InvoiceNo As Integer) As Integer

@@ -196,7 +196,14 @@ Public Class clsReport
             img.Alignment = iTextSharp.text.Image.ALIGN_LEFT
             'resize image
             img.ScaleAbsolute(110.322F, 47.0967F)
-            writer.PageCount = 2
+            ' Page x of y at the foot of the page: y is the template that OnCloseDocument fills
+            ' with the total once it is known.
+            Dim footerFont As BaseFont = BaseFont.CreateFont(fontpath + "/Font/Times.TTF", BaseFont.IDENTITY_H, True)
+            cb.BeginText()
+            cb.SetFontAndSize(footerFont, 10)
+            cb.ShowTextAligned(Element.ALIGN_RIGHT, "Page " & writer.PageNumber & " of", rect.Width / 2, 10, 0)
+            cb.EndText()
+            cb.AddTemplate(Template, rect.Width / 2 - 17, 10)
             ' While CompanyProfileID is 0 the title cell is empty; the constructor never sets it.
             ' For example, 125 gives "Manifest No [125]".
             Dim reportTitleCell As PdfPCell = New PdfPCell(New Paragraph(New Phrase(10,

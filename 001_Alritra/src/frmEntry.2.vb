@@ -23,8 +23,9 @@ Partial Public Class frmEntry
             MessageBox.Show("ادخل رقم الفاتورة")
             Exit Sub
         End If
-        ' IsNumeric guards the CInt below against non-numeric text.
-        If Not IsNumeric(txtInvoiceNoSearch.Text) Then
+        ' Integer.TryParse guards the CInt below against non-numeric text and numbers too large
+        ' for an Integer.
+        If Not Integer.TryParse(txtInvoiceNoSearch.Text, Nothing) Then
             MessageBox.Show("ادخل رقم الفاتورة بشكل صحيح")
             Exit Sub
         End If
@@ -166,7 +167,7 @@ Partial Public Class frmEntry
                     ta.Update_ClientID_InvoiceNo(0, newRow.InvoiceNo)
                     pubDt.Rows.Remove(newRow)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
 
                 ' The grid is rebuilt and the form cleared whether or not the delete went through.

@@ -92,9 +92,9 @@ Partial Public Class frmEntry
 
 
         ' Setting 7 chooses the taller layout with eight table rows, which adds route and notes.
-        ' Without a row for it, the layout falls back to six rows. IIf evaluates both arguments,
-        ' so the lookup runs twice when the row exists.
-        Dim isOr As Boolean = IIf(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Item(0).sValue, 0)
+        ' Without a row for it, the layout falls back to six rows. The lookup runs twice when the
+        ' row exists.
+        Dim isOr As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Item(0).sValue, 0)
         If isOr Then
             doc.MarginTop = 2.88F
             doc.MarginBottom = 0.0F
@@ -255,6 +255,7 @@ Partial Public Class frmEntry
                         Else
                             t = doc.InsertTable(6, 2)
                         End If
+                        t.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
                     End If
 
                 Next
@@ -377,6 +378,7 @@ Partial Public Class frmEntry
                     Else
                         t = doc.InsertTable(6, 2)
                     End If
+                    t.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
                 End If
             Next
             ' Controlled labels start in a new section after all the piece labels.

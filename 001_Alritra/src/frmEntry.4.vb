@@ -6,7 +6,7 @@ Partial Public Class frmEntry
     Inherits System.Windows.Forms.Form
 
     Private Sub PrintWordDocument(ByVal Path As String)
-        Dim p() As Process = Process.GetProcessesByName("WINWORD.EXE")
+        Dim p() As Process = Process.GetProcessesByName("WINWORD")
         Try
             If p.Length > 0 Then
                 Dim mProcess As Process
@@ -18,8 +18,8 @@ Partial Public Class frmEntry
             End If
         Catch ex As Exception
         End Try
+        Dim Word, retval As Object
         Try
-            Dim Word, retval As Object
             ' Word is driven by late binding, so member names here are checked only at run time.
             Word = CreateObject("Word.Application")
             Word.Visible = False
@@ -38,7 +38,9 @@ Partial Public Class frmEntry
             Word.Quit()
 
         Catch ex As Exception
-            ' Any failure while opening or printing shows this single message.
+            ' Any failure while opening or printing quits the hidden Word and shows this single
+            ' message.
+            If Word IsNot Nothing Then Word.Quit()
             MessageBox.Show("خطا في استخدام الطابعة")
         End Try
     End Sub
@@ -56,7 +58,7 @@ Partial Public Class frmEntry
             For Each inv As DAL2.InvoicesRow In pubDt.Rows
                 ' Null payment and cheque columns go out as zero or an empty string; the fields
                 ' below overwrite them only when the row has a value.
-                Dim pkg = New With {.InvoiceDate = inv.InvoiceDate, .Barcode = inv.Barcode, .CustomerName = inv.CustomerName, .CustomerNameInClient = inv.CustomerName, .CustomerIDInClient = inv.CustomerID, .CustomerID = 1, .Pieces = inv.Pieces, .InvoiceNo = inv.InvoiceNo, .InvoiceAmount = inv.InvoiceTotal, .IsCheque = inv.Cheque, .IsCash = inv.Cash, .IsCollecting = inv.Collecting, .IsRefrigerant = inv.Refrigerant, .ChequeDate = "", .CashAmount = 0.0, .ChequeAmount = 0.0, .CollectingAmount = 0, .IsReceipt = inv.Receipt, .IsStand = inv.Stand, .IsOnline = inv.Online, .IsControlled = inv.IsControled, .IsStamp = inv.Stamp, .InvoiceNo2 = inv.InvoiceNo2, .InvoiceNo2Amount = inv.InvoiceTotal2, .InvoiceNo3 = inv.InvoiceNo3, .InvoiceNo3Amount = inv.InvoiceTotal3, .InvoiceNo4 = inv.InvoiceNo4, .InvoiceNo4Amount = inv.InvoiceTotal4, .IsExtraWeight = inv.IsExtraWeight, .ExtraWeight = 0.0, .IsFragile = inv.IsFragile, .Notes = inv.Notes, .IsRefund = inv.IsRefund, .SubCustomerName = ""}
+                Dim pkg = New With {.InvoiceDate = inv.InvoiceDate, .Barcode = inv.Barcode, .CustomerName = inv.CustomerName, .CustomerNameInClient = inv.CustomerName, .CustomerIDInClient = inv.CustomerID, .CustomerID = 1, .Pieces = inv.Pieces, .InvoiceNo = inv.InvoiceNo, .InvoiceAmount = inv.InvoiceTotal, .IsCheque = inv.Cheque, .IsCash = inv.Cash, .IsCollecting = inv.Collecting, .IsRefrigerant = inv.Refrigerant, .ChequeDate = "", .CashAmount = 0.0, .ChequeAmount = 0.0, .CollectingAmount = 0.0, .IsReceipt = inv.Receipt, .IsStand = inv.Stand, .IsOnline = inv.Online, .IsControlled = inv.IsControled, .IsStamp = inv.Stamp, .InvoiceNo2 = inv.InvoiceNo2, .InvoiceNo2Amount = inv.InvoiceTotal2, .InvoiceNo3 = inv.InvoiceNo3, .InvoiceNo3Amount = inv.InvoiceTotal3, .InvoiceNo4 = inv.InvoiceNo4, .InvoiceNo4Amount = inv.InvoiceTotal4, .IsExtraWeight = inv.IsExtraWeight, .ExtraWeight = 0.0, .IsFragile = inv.IsFragile, .Notes = inv.Notes, .IsRefund = inv.IsRefund, .SubCustomerName = ""}
                 If Not inv.IsExtraWeightNull Then
                     pkg.ExtraWeight = inv.ExtraWeight
                 End If

@@ -31,13 +31,13 @@ Partial Public Class frmEntry
             Exit Sub
         End If
 
-        If String.IsNullOrEmpty(txtCustomerNo.Text) Then
+        If Not Integer.TryParse(txtCustomerNo.Text, Nothing) Then
             MessageBox.Show("تأكد من ادخال رقم الزبون")
 
             Exit Sub
         End If
 
-        If String.IsNullOrEmpty(txtInvoiceNo.Text) Then
+        If Not Integer.TryParse(txtInvoiceNo.Text, Nothing) Then
             MessageBox.Show("تأكد من ادخال رقم الفاتورة ")
 
             Exit Sub
@@ -45,9 +45,11 @@ Partial Public Class frmEntry
         If String.IsNullOrEmpty(txtPieces.Text) Then
             txtPieces.Text = "1"
         End If
-        ' A blank piece count, or one below 1, becomes 1.
+        ' A blank or non-numeric piece count, or one below 1, becomes 1.
         If IsNumeric(txtPieces.Text) Then
             If CInt(txtPieces.Text) < 1 Then txtPieces.Text = "1"
+        Else
+            txtPieces.Text = "1"
         End If
         If String.IsNullOrEmpty(txtInvoiceNo.Text) Then txtInvoiceNo.Text = "0"
         If String.IsNullOrEmpty(txtInvoiceNo2.Text) Then txtInvoiceNo2.Text = "0"
@@ -162,8 +164,10 @@ Partial Public Class frmEntry
         curRow.Stand = cbStand.Checked
         curRow.IsControled = cbAdwyehMorsdeh.Checked
         curRow.IsFragile = cbFragile.Checked
-        curRow.IsRefund = False
+        curRow.IsRefund = cbRefund.Checked
         curRow.Barcode = newGetBarcode()
+        ' Without a barcode row for the user, auto mode has no barcode to give, so nothing is added.
+        If AutoGenerateBarcode And curRow.Barcode = "0" Then Exit Sub
         ' PubID numbers rows only within this form's list. PrintBarcode is given this ID.
         PubID += 1
         curRow.ID = PubID
@@ -182,12 +186,12 @@ Partial Public Class frmEntry
         Dim ss As Integer = CInt(dgvData.Rows(dgvData.Rows.Count - 1).Cells(1).Value)
         If curRow.Cheque Then
             If dtCheck.Rows.Count > 0 Then
-                ' Update_By_InvoiceNo receives neither InvoiceNo2–4 nor their totals, and it
-                ' passes curRow.EntryDate. Insert passes Now instead.
+                ' Update_By_InvoiceNo passes curRow.EntryDate. Insert passes Now instead.
                 ta.Update_By_InvoiceNo(curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
                                        curRow.ChequeVAl, curRow.ChequeDate, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                                        curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, curRow.EntryDate,
-                                       curRow.IsControled, curRow.Stamp, curRow.Online, curRow.Notes, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
+                                       curRow.IsControled, curRow.Stamp, curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2,
+                                       curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
 
             Else
                 ta.Insert(curRow.InvoiceNo, curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
@@ -203,7 +207,8 @@ Partial Public Class frmEntry
                 ta.Update_By_InvoiceNo(curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
                                        curRow.ChequeVAl, Nothing, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                                        curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, curRow.EntryDate, curRow.IsControled, curRow.Stamp,
-                                       curRow.Online, curRow.Notes, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
+                                       curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2, curRow.InvoiceNo3, curRow.InvoiceTotal3,
+                                       curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
 
             Else
                 ta.Insert(curRow.InvoiceNo, curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
@@ -215,9 +220,10 @@ Partial Public Class frmEntry
         End If
 
         If AutoPrintBarcode Then
-            ' The lambda captures the variable curRow, not the row it holds now, and the thread
-            ' reads it whenever it runs. curRow is reassigned below when a return entry follows.
-            Dim t As New MyT(Sub() PrintBarcode(curRow.ID))
+            ' The ID is read here, so the thread prints this entry even when curRow is reassigned
+            ' below to a return entry before the thread runs.
+            Dim printID As Integer = curRow.ID
+            Dim t As New MyT(Sub() PrintBarcode(printID))
             Dim th As New Threading.Thread(AddressOf t.Invoke)
             th.Start()
         End If
@@ -310,8 +316,9 @@ Partial Public Class frmEntry
             fil_invoices()
 
             If AutoPrintBarcode Then
-                ' PubID is a field read when the thread runs, not when it is created.
-                Dim t As New MyT(Sub() PrintBarcode(PubID))
+                ' PubID is read here, when the thread is created, not when it runs.
+                Dim printID As Integer = PubID
+                Dim t As New MyT(Sub() PrintBarcode(printID))
                 Dim th As New Threading.Thread(AddressOf t.Invoke)
                 th.Start()
             End If

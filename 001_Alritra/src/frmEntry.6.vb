@@ -59,7 +59,7 @@ Partial Public Class frmEntry
             dr.Cash = row.Cash
             dr.CashVal = row.CashVal
             dr.IsExtraWeight = row.IsExtraWeight
-            dr.ExtraWeight = row.IsExtraWeight
+            dr.ExtraWeight = row.ExtraWeight
             dr.Cheque = row.Cheque
             dr.ChequeVAl = row.ChequeVAl
             If row.IsChequeDateNull Then
@@ -117,9 +117,9 @@ Partial Public Class frmEntry
                 End If
 
                 Try
-                    dr.InvoiceDate = row.InvoiceDate.ToString("dd/MM/yyyy")
+                    dr.InvoiceDate = row.InvoiceDate
                 Catch ex As Exception
-                    dr.InvoiceDate = Now.Date.ToString("dd/MM/yyyy")
+                    dr.InvoiceDate = Now.Date
                 End Try
 
                 dr.Pieces = row.Pieces
@@ -128,7 +128,7 @@ Partial Public Class frmEntry
                 dr.Cash = row.Cash
                 dr.CashVal = row.CashVal
                 dr.IsExtraWeight = row.IsExtraWeight
-                dr.ExtraWeight = row.IsExtraWeight
+                dr.ExtraWeight = row.ExtraWeight
                 dr.Cheque = row.Cheque
                 dr.ChequeVAl = row.ChequeVAl
                 If row.IsChequeDateNull Then
@@ -525,11 +525,11 @@ Partial Public Class frmEntry
     End Sub
 
     ''' <summary>
-    ''' The seed comes from the current millisecond, so calls made within the same millisecond
-    ''' return the same value. The result is from 1 to n - 1, so RandomNumber(10) gives 1 to 9.
+    ''' Each call seeds its own generator from a new Guid, so calls made within the same
+    ''' millisecond differ. The result is from 1 to n - 1, so RandomNumber(10) gives 1 to 9.
     ''' </summary>
     Public Function RandomNumber(n As Integer) As Integer
-        Dim rnd As New Random(DateTime.Now.Millisecond)
+        Dim rnd As New Random(Guid.NewGuid().GetHashCode())
         Return rnd.Next(1, n)
     End Function
 End Class

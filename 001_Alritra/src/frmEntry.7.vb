@@ -53,6 +53,9 @@ Partial Public Class frmEntry
                 If row.Pieces = 0 And row.InvoiceTotal = 0 Then
                     Continue For
                 End If
+                ' A section break separates this invoice's labels from the previous invoice's, so
+                ' none follows the last one.
+                If iCount > 1 Then doc.InsertSectionPageBreak()
                 Dim Address As String = ""
                 Dim Cash As String = ""
                 Dim Pieces As String = "طرد:"
@@ -108,7 +111,7 @@ Partial Public Class frmEntry
                 doc.PageLayout.Orientation = Orientation.Portrait ' just set orientation
                 ' Setting 7 picks the layout. True gives the taller 8-row label with route and
                 ' notes rows on the larger page, and false gives the 6-row label.
-                Dim HeaderType As Boolean = IIf(New SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+                Dim HeaderType As Boolean = If(New SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
                 If HeaderType Then
                     doc.MarginTop = 2.88
                     doc.MarginBottom = 0
@@ -288,22 +291,12 @@ Partial Public Class frmEntry
                         Else
                             t = doc.InsertTable(6, 2)
                         End If
+                        t.AutoFit = AutoFit.ColumnWidth
 
 
                     End If
 
                 Next
-
-
-                ' BoxesCount works as a flag here, and nonzero means piece labels were written.
-                ' iCount counts invoices that got past the skip check. The section break is left
-                ' out when iCount reaches the grid's row count.
-                If BoxesCount Then
-                    If Not iCount = dgvData.Rows.Count Then
-                        doc.InsertSectionPageBreak()
-
-                    End If
-                End If
 
 
                 ' Controlled invoices start a new section and get two identical labels. These
@@ -387,7 +380,8 @@ Partial Public Class frmEntry
                         T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
                         T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
 
-
+                        ' A section break goes between the two controlled labels.
+                        If PASSES = 0 Then doc.InsertSectionPageBreak()
                     Next
                 End If
                 ' Refund invoices get Pieces + ExtraBarcode labels, the same count as the piece
@@ -404,12 +398,9 @@ Partial Public Class frmEntry
 
 
                     For z As Integer = 1 To row.Pieces + ExtraBarcode
-                        Dim T4 As Table
-                        If HeaderType Then
-                            T4 = doc.InsertTable(8, 2)
-                        Else
-                            T4 = doc.InsertTable(6, 2)
-                        End If
+                        ' Each pass fills the table inserted before the loop or after the previous
+                        ' label.
+                        Dim T4 As Table = t
 
 
                         T4.AutoFit = AutoFit.ColumnWidth

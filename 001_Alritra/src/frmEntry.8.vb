@@ -40,6 +40,7 @@ Partial Public Class frmEntry
             MessageBox.Show("المانفيست فارغ لا يمكن الطباعة")
             Return
         End If
+        Dim fs As System.IO.FileStream = Nothing
         Try
 
             Dim CourierName As String = "غير محدد"
@@ -47,7 +48,7 @@ Partial Public Class frmEntry
             If Not Directory.Exists("C:/Labels/") Then
                 Directory.CreateDirectory("C:/Labels/")
             End If
-            Dim fs As System.IO.FileStream = New System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            fs = New System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write)
             ' These margins are replaced by SetMargins before Open, so only the later values
             ' apply.
             Dim document As iTextSharp.text.Document = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 15.0F, 5.0F, 20.0F, 0.0F)
@@ -55,9 +56,9 @@ Partial Public Class frmEntry
             writer.ViewerPreferences = iTextSharp.text.pdf.PdfWriter.PageModeUseOutlines
             Dim PDFevent = New clsReport.PDFevent()
             PDFevent.StartColumnIndex = 0
-            ' lblManifestNo must hold an integer. It is cleared after a print, so it has to be set
-            ' again before the next manifest.
-            PDFevent.CompanyProfileID = CInt(lblManifestNo.Text)
+            ' lblManifestNo holds the number the export returned. It is empty after a print and in
+            ' the Excel export, and Val then gives 0, which leaves the title empty.
+            PDFevent.CompanyProfileID = Val(lblManifestNo.Text)
             ' The header table is built before Open and handed to the page event, so the totals
             ' must be final before the document is built.
             PDFevent.pdfTable = getPageHeader(CourierName)
@@ -83,7 +84,10 @@ Partial Public Class frmEntry
             writer.Close()
 
         Catch ex As Exception
-
+            ' A failed build closes the file and is reported; nothing is opened.
+            If fs IsNot Nothing Then fs.Close()
+            MessageBox.Show(ex.Message)
+            Return
         End Try
 
         Try
@@ -333,7 +337,7 @@ Partial Public Class frmEntry
     Private Sub PrintPDf(ByVal Path As String)
         For Each P As Process In Process.GetProcesses()
             Try
-                If P.ProcessName.Contains("Acrobat.exe") Then P.Kill()
+                If P.ProcessName.Contains("Acrobat") Then P.Kill()
             Catch ex As Exception
 
             End Try
@@ -444,12 +448,12 @@ Partial Public Class frmEntry
             Return
         End If
 
-        If Not IsNumeric(txtCustomerNo.Text) Then
+        If Not Integer.TryParse(txtCustomerNo.Text, Nothing) Then
             Return
         End If
 
-        ' IsNumeric accepts input such as "12.7", and CInt rounds it, so customer 13 is looked up.
-        ' A numeric value outside the Integer range throws OverflowException here.
+        ' Integer.TryParse refuses input such as "12.7" or a number outside the Integer range, so
+        ' CInt below only sees a whole number.
         Dim dt As DAL2.CustomersDataTable = New DAL2TableAdapters.CustomersTableAdapter().GetDataBy_ID(CStr(CInt(txtCustomerNo.Text)))
         If dt.Rows.Count > 0 Then
             txtCustomerName.Text = dt(0).cName

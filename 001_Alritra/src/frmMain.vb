@@ -103,9 +103,9 @@ Public Class frmMain
         If sett.Rows.Count < 6 Then
             MessageBox.Show("New Settings are Missed In Db !! ")
         End If
-        ' This is keyed on the row count, not on whether setting 8 exists. Fewer than six rows
-        ' only warns above; loading continues.
-        If sett.Rows.Count < 8 Then
+        ' Setting 8 is added only when no row holds it. Fewer than six rows only warns above;
+        ' loading continues.
+        If sett.Select("ID = 8").Length = 0 Then
             stta.Insert(8, "اظهار قيمة الكاش و الشيكات بدل الفواتير  عند الادخال", True, 0)
 
         End If

@@ -95,7 +95,7 @@ Partial Public Class frmManifestEntry
             ' The value of settings row 7 picks the taller 8-row layout, which adds the route and
             ' notes rows. It must convert to a Boolean, such as "True" or a number. If the row is
             ' absent, the fallback 0 gives the 6-row layout.
-            Dim isDRATERIA As Boolean = IIf(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+            Dim isDRATERIA As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
 
             ' Each page size and margin set belongs to one layout's row count. Changing the rows
             ' without adjusting the page can make one label spill onto two pages.
@@ -264,6 +264,7 @@ Partial Public Class frmManifestEntry
                     Else
                         t = DocumentX.InsertTable(6, 2)
                     End If
+                    t.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
                 End If
             Next
 
@@ -441,8 +442,8 @@ Partial Public Class frmManifestEntry
             ' the same path built above.
             DocumentX.Save("")
 
-            ' A print failure is swallowed here. The generic error message therefore covers only
-            ' failures while building or saving the document, not while printing.
+            ' PrintWordDocument shows its own message for a print failure. The generic error
+            ' message below covers failures while building or saving the document.
             Try
                 PrintWordDocument("C:/Labels/Label_" & BarCodeNo + RandomNo + ".doc")
             Catch ex As Exception

@@ -37,8 +37,8 @@ Partial Public Class frmManifestEntry
             Dim ObjManifestPopup As New frmManifestPopup
             ' Stays -1 only when the popup is not confirmed, and in that case nothing below runs.
             Dim SelectedManifestID As Integer = -1
-            ' Exceptions from the popup, Fill_Grid or GetNewBarcode all end in the empty Catch
-            ' with no message.
+            ' Exceptions from the popup, Fill_Grid or GetNewBarcode all end in the Catch, which
+            ' shows their message.
             If ObjManifestPopup.ShowDialog() = DialogResult.OK Then
                 SelectedManifestID = ObjManifestPopup.ManifestID
                 lblManifestID.Text = SelectedManifestID.ToString
@@ -53,13 +53,13 @@ Partial Public Class frmManifestEntry
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
     ''' <summary>
     ''' Sets pubManifestID before the request, so it changes even if loading then fails. Returns
-    ''' True whenever it returns; failures throw instead.
+    ''' False when the request fails, after showing why; other failures throw.
     ''' </summary>
     Public Function Fill_Grid(ManifestID As Integer) As Boolean
         dgvPackages.AutoGenerateColumns = False
@@ -67,13 +67,13 @@ Partial Public Class frmManifestEntry
         Dim manifestinfojson = ""
         Try
 
-            ' After an error here the method keeps going and parses the unchanged text.
             manifestinfojson = web.GetManifest_By_ID(UserName, Password, CStr(ManifestID))
 
         Catch ex As Exception
             MessageBox.Show("حدث خطا في  Fill_Grid")
 
             MessageBox.Show(ex.Message)
+            Return False
         End Try
 
         ' The reply must be a JSON object holding ManifestDetailsList and the header fields read

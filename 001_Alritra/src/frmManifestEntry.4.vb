@@ -31,6 +31,7 @@ Partial Public Class frmManifestEntry
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub dgvPackages_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPackages.CellContentClick
@@ -150,7 +151,7 @@ Partial Public Class frmManifestEntry
                     ' If the cheque date fails to parse, the error is swallowed and the picker
                     ' keeps its current value. The cheque amount is still loaded.
                     Try
-                        dtpChequeDate.Value = Date.Parse(CStr(objM.Item("ChequeDate"))).ToString("dd/MM/yyyy")
+                        dtpChequeDate.Value = Date.Parse(CStr(objM.Item("ChequeDate")))
                     Catch ex As Exception
 
                     End Try

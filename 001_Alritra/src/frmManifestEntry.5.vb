@@ -83,7 +83,7 @@ Partial Public Class frmManifestEntry
             ' Setting 7 picks the layout. True gives the 180 x 155 page with an 8-row table that
             ' adds route and notes rows. False gives the 170.07 x 113.3 page with 6 rows. Every
             ' later table size and row index depends on c1.
-            Dim c1 As Boolean = IIf(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+            Dim c1 As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
 
             If c1 Then
                 doc.MarginTop = 2.88
@@ -236,6 +236,7 @@ Partial Public Class frmManifestEntry
                     Else
                         labelTable = doc.InsertTable(6, 2)
                     End If
+                    labelTable.AutoFit = AutoFit.ColumnWidth
 
                 End If
             Next
@@ -319,6 +320,8 @@ Partial Public Class frmManifestEntry
                     Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
                     Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, BB)
                     Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    ' A section break goes between the two controlled labels.
+                    If j1 = 0 Then doc.InsertSectionPageBreak(False)
                 Next
             End If
 

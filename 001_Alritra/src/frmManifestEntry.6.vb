@@ -263,19 +263,25 @@ Partial Public Class frmManifestEntry
             obl.SubCustomerName = txtSubCustomerName.Text
         End If
 
-        ' The line is added to the local list before the service call. If that call fails, the
-        ' line stays in the list and still counts for the duplicate checks above.
+        ' The line is added to the local list before the service call. If that call fails or the
+        ' service refuses the line, it is taken out of the list again, so it can be added again.
         OfflineManifestDetailsList.Add(obl)
 
         Try
 
             json = web.Add_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = obl}))
         Catch ex As Exception
+            OfflineManifestDetailsList.Remove(obl)
             MessageBox.Show(" حدث خطا في AddNewManifest 2 ")
             MessageBox.Show(ex.Message)
             Return
         End Try
         Dim addmanifestobj As JObject = JObject.Parse(json)
+        If Not CBool(addmanifestobj("Result")("IsDone")) Then
+            OfflineManifestDetailsList.Remove(obl)
+            MessageBox.Show(addmanifestobj("Result")("Msg").ToString())
+            Return
+        End If
 
         If (AutoPrintBarcode = True) Then
 
@@ -475,7 +481,7 @@ Partial Public Class frmManifestEntry
             ExtraBarcode = dt(5).nValue
 
         End If
-        ' A failed customer fetch is ignored, and jsonCustomersArray keeps whatever value it
+        ' A failed customer fetch is shown, and jsonCustomersArray keeps whatever value it
         ' already had.
         Try
             If (CustomerWsUse = True) Then
@@ -484,6 +490,7 @@ Partial Public Class frmManifestEntry
                 jsonCustomersArray = custobj("Customers")
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -657,7 +664,7 @@ Partial Public Class frmManifestEntry
             End If
 
             Dim serializer = New JavaScriptSerializer()
-            Dim json As String = web.Update_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = obl}))
+            Dim json As String
 
             Try
                 json = web.Update_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = obl}))
@@ -685,9 +692,9 @@ Partial Public Class frmManifestEntry
             OfflineManifestDetailsList.Remove(obldetailstoremove)
             OfflineManifestDetailsList.Add(obl)
             ' After an update the line is reprinted by its detail ID, whatever AutoPrintBarcode is
-            ' set to.
+            ' set to. The ID comes from obl, read on this thread, not from the label.
             Dim objThread As New Thread(Sub()
-                                            PrintBarcode(CInt(lblManifestDetailsID.Text))
+                                            PrintBarcode(obl.ID)
                                         End Sub)
             objThread.Start()
             btnAddManifestDetails.Visible = False
@@ -701,7 +708,7 @@ Partial Public Class frmManifestEntry
 
     ''' <summary>
     ''' In auto mode the service supplies the next barcode, or "-1" when the customer has none. Any
-    ''' failure is ignored and leaves the field unchanged. In manual mode the field is enabled and
+    ''' failure is shown and leaves the field unchanged. In manual mode the field is enabled and
     ''' cleared for typing.
     ''' </summary>
     Private Sub GetNewBarcode()
@@ -727,7 +734,7 @@ Partial Public Class frmManifestEntry
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

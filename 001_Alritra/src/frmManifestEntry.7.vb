@@ -76,8 +76,8 @@ Partial Public Class frmManifestEntry
                 notFound = True
                 For Each jsonObejctCustomer As JObject In jsonCustomersArray
                     ' The loop does not stop at a match, so if an ID appears twice the last name
-                    ' wins. Non-numeric input makes CInt throw, and the empty Catch then skips the
-                    ' not-found message.
+                    ' wins. Non-numeric input makes CInt throw, and the Catch then clears the
+                    ' fields as for an unknown number.
                     If CInt(jsonObejctCustomer("ID")) = CInt(txtCustomerNo.Text) Then
                         txtCustomerName.Text = CStr(jsonObejctCustomer("cName"))
                         lsbCustomers.Visible = False
@@ -94,7 +94,9 @@ Partial Public Class frmManifestEntry
 
 
             Catch ex As Exception
-
+                txtCustomerName.Text = String.Empty
+                txtCustomerNo.Text = String.Empty
+                MessageBox.Show("رقم الزبون غير صحيح")
             End Try
         Else
             Dim taCustomers As New DAL2TableAdapters.CustomersTableAdapter
@@ -120,9 +122,9 @@ Partial Public Class frmManifestEntry
     End Sub
 
     Public Function RandomNumber(n As Integer) As Integer
-        ' The seed is only the current millisecond (0 to 999), so calls within the same
-        ' millisecond return the same number.
-        Dim Generator As System.Random = New System.Random(System.DateTime.Now.Millisecond())
+        ' Each call seeds its own generator from a new Guid, so calls within the same
+        ' millisecond still differ.
+        Dim Generator As System.Random = New System.Random(Guid.NewGuid().GetHashCode())
         ' The upper bound is exclusive: n = 10 gives 1 to 9, n = 1 always gives 1, and n below 1
         ' throws ArgumentOutOfRangeException.
         Return Generator.Next(1, n)

@@ -58,9 +58,12 @@ Partial Public Class frmManifestEntry
         Dim Manifest = JObject.Parse(strManifestDetails)
         ' Settings row 7 decides whether labels carry the route and notes rows. Its sValue is
         ' converted to Boolean.
-        Dim RouteAppear As Boolean = IIf(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+        Dim RouteAppear As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
 
         For i = 0 To Manifest("ManifestDetailsList").Count - 1
+            ' A section break separates this package's labels from the previous package's, so none
+            ' follows the last one.
+            If i > 0 Then document.InsertSectionPageBreak()
             Dim Package As JObject = Manifest("ManifestDetailsList")(i)
             Dim CustomerAddress As String = ""
             ' Default route text kept when the customer has no route or the lookup fails.
@@ -257,8 +260,8 @@ Partial Public Class frmManifestEntry
 
 
                 ' A page break and a fresh table come only between labels of the same package.
-                ' Packages are split by the section break below, so no blank page follows the last
-                ' label.
+                ' Packages are split by the section break at the top of the loop, so no blank page
+                ' follows the last label.
                 If index < (CInt(Package("PackagePeices").ToString) + ExtraBarcode) Then
                     document.InsertParagraph.InsertPageBreakBeforeSelf()
                     document.Paragraphs.Last.Remove(False)
@@ -268,14 +271,10 @@ Partial Public Class frmManifestEntry
                     Else
                         t = document.InsertTable(6, 2)
                     End If
+                    t.AutoFit = AutoFit.ColumnWidth
                 End If
 
             Next
-            ' No section break after the last package, so the document does not end on an empty
-            ' section.
-            If i <> Manifest("ManifestDetailsList").Count - 1 Then
-                document.InsertSectionPageBreak()
-            End If
             ' IsControlled must parse as "True" or "False". When true, two extra labels follow,
             ' carrying the controlled-medicine heading, the barcode and its number, but no
             ' consignee or piece count.
@@ -353,7 +352,7 @@ Partial Public Class frmManifestEntry
                     t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border1)
                     t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border1)
 
-                    If index2 <> CInt(Package("PackagePeices").ToString) + 1 Then
+                    If index2 = 0 Then
                         document.InsertSectionPageBreak()
                     End If
                 Next

@@ -13,16 +13,17 @@ Partial Public Class frmManifestEntry
 
     ''' <summary>
     ''' Word is driven by late binding, so member calls are resolved only at run time. The previous
-    ''' ActivePrinter is kept and put back after PrintOut. Any error, including Word being absent,
-    ''' is swallowed silently.
+    ''' ActivePrinter is kept and put back after PrintOut. On any error, including Word being
+    ''' absent, the printer is put back, Word is quit and a message is shown.
     ''' </summary>
     Private Sub PrintWordDocument(ByVal Path As String)
+        Dim oApp As Object = Nothing
+        Dim oldprinter As Object = Nothing
         Try
-            Dim oApp As Object
             oApp = CreateObject("Word.Application")
 
             oApp.Visible = False
-            Dim oldprinter = oApp.ActivePrinter
+            oldprinter = oApp.ActivePrinter
             oApp.ActivePrinter = ""
             Dim Doc = oApp.Documents.Open(Path)
             Doc.ActiveWindow.Visible = False
@@ -32,27 +33,31 @@ Partial Public Class frmManifestEntry
             Doc.Close()
             oApp.Quit()
         Catch ex As Exception
-
+            If oApp IsNot Nothing Then
+                If oldprinter IsNot Nothing Then oApp.ActivePrinter = oldprinter
+                oApp.Quit()
+            End If
+            MessageBox.Show("خطا في استخدام الطابعة")
         End Try
 
     End Sub
 
     Private Sub lsbCustomers_DoubleClick(sender As Object, e As EventArgs) Handles lsbCustomers.DoubleClick
+        ' A double-click that leaves no item selected changes nothing.
+        If lsbCustomers.SelectedValue Is Nothing Then Exit Sub
         txtCustomerName.Text = lsbCustomers.Text
-        ' A selected item is required here. This handler has no Try, so a missing SelectedValue
-        ' raises an exception.
         txtCustomerNo.Text = lsbCustomers.SelectedValue.ToString
         lsbCustomers.Visible = False
     End Sub
 
     Private Sub txtCustomerName_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCustomerName.KeyDown
         Try
-            ' Enter and Tab take the same path. With no selection, SelectedValue is Nothing and
-            ' the exception is swallowed. By then txtCustomerName has already been overwritten
-            ' while txtCustomerNo keeps its old value.
+            ' Enter and Tab take the same path. The number is read first: with no selection,
+            ' SelectedValue is Nothing and the Catch clears the number, so no earlier customer
+            ' stays under the typed name.
             If e.KeyCode = Keys.Enter Then
-                txtCustomerName.Text = lsbCustomers.Text
                 txtCustomerNo.Text = lsbCustomers.SelectedValue.ToString
+                txtCustomerName.Text = lsbCustomers.Text
                 lsbCustomers.Visible = False
 
                 If txtCustomerNo.Text = "1" And CustomerWsUse Then
@@ -69,8 +74,8 @@ Partial Public Class frmManifestEntry
 
             End If
             If e.KeyCode = Keys.Tab Then
-                txtCustomerName.Text = lsbCustomers.Text
                 txtCustomerNo.Text = lsbCustomers.SelectedValue.ToString
+                txtCustomerName.Text = lsbCustomers.Text
                 lsbCustomers.Visible = False
 
                 If txtCustomerNo.Text = "1" And CustomerWsUse Then
@@ -87,7 +92,8 @@ Partial Public Class frmManifestEntry
 
             End If
         Catch ex As Exception
-
+            txtCustomerNo.Text = ""
+            MessageBox.Show("تاكد من ادخال اسم الزبون")
         End Try
 
 
@@ -291,6 +297,7 @@ Partial Public Class frmManifestEntry
             Exit Sub
         End If
 
+        Dim fs As FileStream = Nothing
         Try
 
 
@@ -307,7 +314,7 @@ Partial Public Class frmManifestEntry
             If Not Directory.Exists("C:/Labels/") Then
                 Directory.CreateDirectory("C:/Labels/")
             End If
-            Dim fs As FileStream = New FileStream("C:/Labels/Manifest" + rnd.ToString + ".pdf", FileMode.Create, FileAccess.Write)
+            fs = New FileStream("C:/Labels/Manifest" + rnd.ToString + ".pdf", FileMode.Create, FileAccess.Write)
 
 
             Dim doc As iTextSharp.text.Document = New Document(PageSize.A4, 15, 5, 20, 0)
@@ -356,11 +363,13 @@ Partial Public Class frmManifestEntry
             fs.Close()
             writer.Close()
         Catch ex As Exception
-
+            ' A failed build closes the file and is reported; nothing is opened.
+            If fs IsNot Nothing Then fs.Close()
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
-        ' This step runs whether or not the build block above succeeded, because that block
-        ' swallows its errors. Only errors from printing reach the user.
+        ' This step runs only when the build block above succeeded.
         Try
             PrintPDf("C:/Labels/Manifest" + rnd.ToString + ".pdf")
         Catch ex As Exception

@@ -24,8 +24,8 @@ Public Class frmPrinterSettings
         Dim ad As New PrinterSettingsTableAdapter
         Dim dt As DAL2.PrinterSettingsDataTable = ad.GetData()
         If dt.Rows.Count > 1 Then
-            txtBarcodePrinter.Text = IIf(dt(0).IspValueNull, "", dt(0).pValue)
-            txtPaperPrinter.Text = IIf(dt(1).IspValueNull, "", dt(1).pValue)
+            txtBarcodePrinter.Text = If(dt(0).IspValueNull, "", dt(0).pValue)
+            txtPaperPrinter.Text = If(dt(1).IspValueNull, "", dt(1).pValue)
         End If
     End Sub
 
@@ -39,8 +39,9 @@ Public Class frmPrinterSettings
                 txtBarcodePrinter.Text = frm.PrinterName
                 Call UpdatePrinters()
             End If
+            frm.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -51,8 +52,9 @@ Public Class frmPrinterSettings
                 txtPaperPrinter.Text = frm.PrinterName
                 Call UpdatePrinters()
             End If
+            frm.Dispose()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class

@@ -236,7 +236,14 @@ Public Class clsReport
             logo1.Alignment = Element.ALIGN_LEFT
             logo1.ScaleAbsolute(110.322, 47.0967)
 
-            writer.PageCount = 2
+            ' Page x of y at the foot of the page: y is the template that OnCloseDocument fills
+            ' with the total once it is known.
+            Dim footerFont As BaseFont = BaseFont.CreateFont(appStartPath + "/Font/Times.TTF", BaseFont.IDENTITY_H, True)
+            cb.BeginText()
+            cb.SetFontAndSize(footerFont, 10)
+            cb.ShowTextAligned(Element.ALIGN_RIGHT, "Page " & writer.PageNumber & " of", pageSize.Width / 2, 10, 0)
+            cb.EndText()
+            cb.AddTemplate(template, pageSize.Width / 2 - 17, 10)
 
             'Add the Header text
             Dim masterHeaderText As New PdfPCell(New Paragraph(New iTextSharp.text.Phrase(10, CStr(IIf(CompanyProfileID = 0, "", "Manifest No [" & CompanyProfileID & "]")), font8)))

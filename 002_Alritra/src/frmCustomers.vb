@@ -70,6 +70,8 @@ Public Class frmCustomers
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
         txtCustomerNameFilter.Text = ""
+        txtCustomerNoFilter.Text = ""
+        fillCustomers()
     End Sub
 
     Private Sub txtCustomerNo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCustomerNo.KeyDown

@@ -33,7 +33,13 @@ Public Class frmMain
 
         Try
             Using webClient As New System.Net.WebClient()
-                latestVersion = webClient.DownloadString(versionUrl).Trim()
+                ' The download runs in the background while the window keeps handling its
+                ' messages, so it does not freeze until the server answers.
+                Dim download = webClient.DownloadStringTaskAsync(versionUrl)
+                While Not download.Wait(50)
+                    Application.DoEvents()
+                End While
+                latestVersion = download.Result.Trim()
             End Using
 
             If latestVersion <> currentVersion Then
@@ -140,7 +146,7 @@ Public Class frmMain
             MessageBox.Show("New Settings are Missed In Db !! ")
         End If
 
-        If dt.Rows.Count() < 8 Then
+        If dt.Select("ID = 8").Length = 0 Then
             db.InsertSetting(8, "اظهار قيمة الكاش و الشيكات بدل الفواتير  عند الادخال", True, 0)
         End If
 

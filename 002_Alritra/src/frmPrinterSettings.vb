@@ -57,7 +57,8 @@ Public Class frmPrinterSettings
                     UpdatePrinters()
                 End If
             End Using
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -69,7 +70,8 @@ Public Class frmPrinterSettings
                     UpdatePrinters()
                 End If
             End Using
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -13,6 +13,8 @@ Public Class frmSettings
 
     Private Sub dgvSettings_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSettings.CellContentClick
         If e.RowIndex < 0 Then Exit Sub
+        ' The grid's blank new row holds no setting.
+        If dgvSettings.Rows(e.RowIndex).IsNewRow Then Exit Sub
         If e.ColumnIndex <> dgvSettings.Columns("colVal").Index Then Exit Sub
 
         Dim id As Integer = Convert.ToInt32(dgvSettings.Rows(e.RowIndex).Cells("colID").Value)

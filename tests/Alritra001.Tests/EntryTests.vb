@@ -73,7 +73,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub ManualBarcodeMustBeTwelveDigits()
+    Public Sub BadBarcodeOrNumbersAreRefusedAndBadPiecesBecomeOne()
         Using app As New TestApp
             Prepare(app)
             app.Run(Sub()
@@ -81,9 +81,13 @@ Public Class EntryTests
                         AddInvoice(form, "41", "9004", "10", "12345")
                         AddInvoice(form, "41", "9004", "10", "ABCDEFGHIJKL")
                         AddInvoice(form, "41", "9004", "10", "")
+                        AddInvoice(form, "4l", "9004", "10", "200000000004")
+                        AddInvoice(form, "41", "9OO4", "10", "200000000004")
+                        form.txtPieces.Text = "two"
+                        AddInvoice(form, "41", "9004", "10", "200000000004")
                     End Sub)
-            Assert.Equal({"يجب ان يكون عدد خانات الباركود 12 خانة فقط", "ادخل الباركود", "ادخل الباركود"}, app.Messages)
-            Assert.Equal(0, app.Query("SELECT * FROM Invoices").Rows.Count)
+            Assert.Equal({"يجب ان يكون عدد خانات الباركود 12 خانة فقط", "ادخل الباركود", "ادخل الباركود", "تأكد من ادخال رقم الزبون", "تأكد من ادخال رقم الفاتورة "}, app.Messages)
+            Assert.Equal({"9004|1"}, app.Query("SELECT InvoiceNo, Pieces FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
         End Using
     End Sub
 
@@ -91,13 +95,18 @@ Public Class EntryTests
     Public Sub AutomaticBarcodesFollowTheUsersCurrentBarcode()
         Using app As New TestApp
             Prepare(app)
-            app.Execute("UPDATE Settings SET sValue = 1 WHERE ID = 3")
+            app.Execute("UPDATE Settings SET sValue = 1 WHERE ID = 3; DELETE FROM Barcodes")
             app.Run(Sub()
                         Dim form = OpenScreen(app)
+                        ' Without the user's barcode there is none to give, and nothing is added.
+                        AddInvoice(form, "41", "9005", "10", "")
+                        Assert.Equal(0, form.dgvData.Rows.Count)
+                        app.Execute("INSERT INTO Barcodes VALUES (1001, '200000000000')")
                         AddInvoice(form, "41", "9005", "10", "")
                         AddInvoice(form, "42", "9006", "20", "")
                     End Sub)
             Assert.Equal({"200000000001", "200000000002"}, app.Query("SELECT Barcode FROM Invoices ORDER BY InvoiceNo").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            Assert.Equal({"يجب اضافة باركود من شاشة ادارة الباركود"}, app.Messages)
         End Using
     End Sub
 
@@ -147,11 +156,16 @@ Public Class EntryTests
     <Fact>
     Public Sub OneInvoiceOrAllArePrintedAsLabels()
         Using app As New TestApp
-            app.Execute("UPDATE PrinterSettings SET pValue = 'BarcodePrinter' WHERE ID = 1")
+            ' Without setting 7 the labels take the six-row layout.
+            app.Execute("UPDATE PrinterSettings SET pValue = 'BarcodePrinter' WHERE ID = 1; DELETE FROM Settings WHERE ID = 7")
             app.Run(Sub()
                         Dim form = ScreenWithTwoInvoices(app)
                         ClickCell(form.dgvData, 9, 1)
                         Assert.True(TestApp.WaitFor(Function() app.PrintedJobs("BarcodePrinter").Any(Function(f) f.Contains("Label_200000000002"))))
+                        form.cbAdwyehMorsdeh.Checked = True
+                        AddInvoice(form, "41", "9003", "60", "200000000003")
+                        form.cbRefund.Checked = True
+                        AddInvoice(form, "42", "9004", "70", "200000000004")
                         form.btnPrintAll.PerformClick()
                         Assert.True(TestApp.WaitFor(Function() app.PrintedJobs("BarcodePrinter").Count = 2))
                     End Sub)
@@ -161,6 +175,9 @@ Public Class EntryTests
                 Assert.Contains("200000000001", text)
                 Assert.Contains("كاش:50", text)
             End Using
+            ' One label a page: a piece label each, two controlled labels for 9003 and a return
+            ' label for 9004, a single break between labels, none at the end and no empty table.
+            Assert.Equal("TSTSTSTSTSTPT", TestApp.LabelLayout(all))
         End Using
     End Sub
 
@@ -223,21 +240,39 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub ExportSendsTheManifestMarksLinesAndPrintsIt()
+    Public Sub ExportSendsTheStoredManifestMarksLinesAndPrintsIt()
         Using app As New TestApp
             app.Execute("UPDATE PrinterSettings SET pValue = 'PaperPrinter' WHERE ID = 2")
             app.Run(Sub()
+                        ' A machine that writes dates month first.
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                         Dim form = ScreenWithTwoInvoices(app)
                         ' A refund adds a return line that repeats its invoice's barcode.
                         form.cbRefund.Checked = True
+                        form.txtInvoiceDate.Text = "25/11/2026"
                         AddInvoice(form, "41", "9003", "70", "200000000003")
+                        form.cbExtraWeight.Checked = True
+                        form.txtExtraWeight.Text = "2.5"
+                        form.cbCollecting.Checked = True
+                        form.txtCollectingAmount.Text = "12.5"
+                        AddInvoice(form, "42", "9004", "30", "200000000004")
+                        form.Close()
+                        ' Opened again, the screen loads the stored invoices with the return line.
+                        form = New frmEntry
+                        form.Show()
+                        Dim refunds = form.dgvData.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(2).Value) = "9003")
+                        Assert.Equal({New Date(2026, 11, 25), New Date(2026, 11, 25)}, refunds.Select(Function(r) CDate(r.Cells(4).Value)))
                         form.btnExport.PerformClick()
                         Assert.Equal(0, form.dgvData.Rows.Count)
                     End Sub)
             Dim manifest = JObject.Parse(app.Web.GetManifests("1001", "1234"))("Manifests").Single()
-            Assert.Equal("5001|4|2", String.Join("|", manifest("ManifestNo"), manifest("Packages"), manifest("ManifestStatusID")))
-            Assert.Equal({"True|0", "True|0", "True|0"}, app.Query("SELECT IsExported, ClientID FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
-            Assert.Equal("200000000003", app.Query("SELECT CurrentBarcode FROM Barcodes").Rows(0)(0))
+            Assert.Equal("5001|5|2", String.Join("|", manifest("ManifestNo"), manifest("Packages"), manifest("ManifestStatusID")))
+            Dim line = JObject.Parse(app.Web.GetManifest_By_ID("1001", "1234", "1"))("ManifestDetailsList").Single(Function(l) CStr(l("InvoiceNo")) = "9004")
+            Dim notes = JObject.Parse(app.Web.GetManifestDetails_By_ID("1001", "1234", CStr(line("ID"))))("ManifestDetail")("ManifestNotes")
+            ' Extra weight (4) and collecting (8) keep their amounts.
+            Assert.Equal({"4=2.5", "8=12.5"}, notes.Select(Function(n) n("ManifestDetailsNotesID").ToString() & "=" & CDbl(n("nValue")).ToString(Globalization.CultureInfo.InvariantCulture)))
+            Assert.Equal({"True|0", "True|0", "True|0", "True|0"}, app.Query("SELECT IsExported, ClientID FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+            Assert.Equal("200000000004", app.Query("SELECT CurrentBarcode FROM Barcodes").Rows(0)(0))
             Assert.True(New FileInfo(Directory.GetFiles(Path.Combine(app.Folder, "C:", "Labels"), "Manifest*.pdf").Single()).Length > 0)
             Assert.Contains("PaperPrinter", TestApp.DefaultPrinter())
         End Using
@@ -258,6 +293,9 @@ Public Class EntryTests
             End Using
             Assert.Equal({"True", "True"}, app.Query("SELECT IsExported FROM Invoices").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
             Assert.Equal("200000000002", app.Query("SELECT CurrentBarcode FROM Barcodes").Rows(0)(0))
+            ' The manifest is printed without a manifest number, its page numbered.
+            Dim pdf = Directory.GetFiles(Path.Combine(app.Folder, "C:", "Labels"), "Manifest*.pdf").Single()
+            Assert.Equal({"Page 1 of 1"}, TestApp.PageNumbers(pdf))
         End Using
     End Sub
 

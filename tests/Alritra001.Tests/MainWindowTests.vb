@@ -5,10 +5,13 @@
 Public Class MainWindowTests
 
     <Fact>
-    Public Sub FewerThanSixSettingsWarnAndSettingEightIsAdded()
+    Public Sub FewerThanSixSettingsWarnAndSettingEightIsAddedOnce()
         Using app As New TestApp
             app.Execute("DELETE FROM Settings WHERE ID IN (6, 7)")
-            app.Run(Sub() app.Login())
+            app.Run(Sub()
+                        app.Login().Close()
+                        Assert.NotNull(app.Login())
+                    End Sub)
             Assert.Equal({"New Settings are Missed In Db !! "}, app.Messages)
             Assert.Equal({1, 2, 3, 4, 5, 8}, app.Query("SELECT ID FROM Settings ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
         End Using
@@ -64,8 +67,9 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ChosenPrintersAreStoredAndCancelChangesNothing()
+    Public Sub ChosenPrintersAreStoredCancelChangesNothingAndAFailedSaveIsShown()
         Using app As New TestApp
+            app.Execute("UPDATE PrinterSettings SET pValue = NULL WHERE ID = 1")
             app.OnDialog(Of frmPrinters)(Sub(printers)
                                               printers.lsbPrinters.SelectedItem = "PaperPrinter"
                                               printers.btnOK.PerformClick()
@@ -81,8 +85,16 @@ Public Class MainWindowTests
                         main.tsmiPrintingSettings.PerformClick()
                         form = Application.OpenForms.OfType(Of frmPrinterSettings)().Single()
                         Assert.Equal("|PaperPrinter", form.txtBarcodePrinter.Text & "|" & form.txtPaperPrinter.Text)
+                        app.Execute("ALTER TABLE PrinterSettings RENAME TO PrinterSettingsGone")
+                        app.OnDialog(Of frmPrinters)(Sub(printers)
+                                                          printers.lsbPrinters.SelectedItem = "BarcodePrinter"
+                                                          printers.btnOK.PerformClick()
+                                                      End Sub)
+                        form.btnSelectBarcodePrinter.PerformClick()
                     End Sub)
-            Assert.Equal({"تم الحفظ بنجاح"}, app.Messages)
+            Assert.Equal(2, app.Messages.Count)
+            Assert.Equal("تم الحفظ بنجاح", app.Messages(0))
+            Assert.Contains("PrinterSettings", app.Messages(1))
         End Using
     End Sub
 

@@ -103,6 +103,26 @@ Public Class ManifestEntryTests
     End Sub
 
     <Fact>
+    Public Sub FailedServiceCallsAreShownAndTheLineIsAddedOnceTheServiceIsBack()
+        Using app As New TestApp
+            app.Execute("UPDATE Settings SET sValue = 1 WHERE ID = 3")
+            app.Run(Sub()
+                        Dim form = OpenScreen(app)
+                        form.btnCreateNewManifest.PerformClick()
+                        AddLine(form, "2", form.txtBarcode.Text, "501", "10")
+                        app.Service.Stop()
+                        form.btnRefreshBarcode.PerformClick()
+                        AddLine(form, "3", "100000000002", "502", "20")
+                        app.Service.Start(app.Port)
+                        AddLine(form, "3", "100000000002", "502", "20")
+                        Assert.Equal(2, form.dgvPackages.Rows.Count)
+                    End Sub)
+            Assert.Equal(3, app.Messages.Count)
+            Assert.Equal(" حدث خطا في AddNewManifest 2 ", app.Messages(1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NewManifestThenOpenTheExistingOne()
         Using app As New TestApp
             app.OnDialog(Of frmManifestPopup)(Sub(popup)
@@ -133,6 +153,7 @@ Public Class ManifestEntryTests
                         Assert.Equal("501", form.txtInvoiceNo.Text)
                         Assert.Equal("صيدلية علي", form.txtCustomerName.Text)
                         form.txtInvoiceAmount.Text = "150"
+                        form.cbControlled.Checked = True
                         form.btnUpdateManifestDetails.PerformClick()
                         Assert.True(TestApp.WaitFor(Function() app.PrintedJobs("BarcodePrinter").Any(Function(f) f.Contains("100000000001"))))
                         ClickCell(form.dgvPackages, 9, 1)
@@ -140,6 +161,8 @@ Public Class ManifestEntryTests
                     End Sub)
             Dim lines = Manifest(app, "1")("ManifestDetailsList")
             Assert.Equal(150.0, CDbl(lines.Single()("InvoiceAmount")))
+            ' The piece label, then the two controlled labels, each on its own page.
+            Assert.Equal("TSTST", TestApp.LabelLayout(app.PrintedJobs("BarcodePrinter").Single()))
             Assert.Contains("تم الحذف بنجاح", app.Messages)
         End Using
     End Sub
@@ -199,6 +222,10 @@ Public Class ManifestEntryTests
             app.Execute("UPDATE Settings SET sValue = 1 WHERE ID = 4")
             app.Run(Sub()
                         Dim form = ScreenWithTwoLines(app)
+                        ' Enough lines for a second page.
+                        For i = 1 To 38
+                            AddLine(form, "2", CStr(100000000010 + i), CStr(600 + i), "10")
+                        Next
                         form.btnCloseManifest.PerformClick()
                         form.btnPrintManifest.PerformClick()
                         form.btnNewManifest.PerformClick()
@@ -214,6 +241,8 @@ Public Class ManifestEntryTests
             Assert.True(sizes(0).Height > sizes(0).Width)
             Assert.True(sizes(1).Width > sizes(1).Height)
             Assert.Contains("DejaVuSans", File.ReadAllText(pdfs(0)))
+            Assert.Equal({"Page 1 of 2", "Page 2 of 2"}, TestApp.PageNumbers(pdfs(0)))
+            Assert.Equal({"Page 1 of 1"}, TestApp.PageNumbers(pdfs(1)))
             Assert.Contains("PaperPrinter", TestApp.DefaultPrinter())
             Assert.Contains("خطا في عملية فتح الملف ", app.Messages)
         End Using
@@ -251,14 +280,23 @@ Public Class ManifestEntryTests
                         form.txtCustomerNo.Text = "99"
                         Raise(form.txtCustomerNo, "OnLeave", EventArgs.Empty)
                         Assert.Equal("", form.txtCustomerName.Text)
+                        form.txtCustomerNo.Text = "3"
+                        Raise(form.txtCustomerNo, "OnLeave", EventArgs.Empty)
+                        form.txtCustomerNo.Text = "x3"
+                        Raise(form.txtCustomerNo, "OnLeave", EventArgs.Empty)
+                        Assert.Equal("|", form.txtCustomerNo.Text & "|" & form.txtCustomerName.Text)
                         form.txtCustomerName.Text = "الأمل"
                         PressKey(form.txtCustomerName, Keys.Enter)
                         Assert.Equal("4", form.txtCustomerNo.Text)
+                        ' A name that no customer has picks none, and the number is cleared too.
+                        form.txtCustomerName.Text = "لا احد"
+                        PressKey(form.txtCustomerName, Keys.Enter)
+                        Assert.Equal("", form.txtCustomerNo.Text)
                         GetType(frmManifestEntry).GetMethod("btnSearchForClient_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, EventArgs.Empty})
                         Assert.Equal("5", form.txtCustomerNo.Text)
                         Assert.Equal("Khalil Pharmacy", form.txtCustomerName.Text)
                     End Sub)
-            Assert.Equal({"رقم الزبون غير صحيح"}, app.Messages)
+            Assert.Equal({"رقم الزبون غير صحيح", "رقم الزبون غير صحيح", "تاكد من ادخال اسم الزبون"}, app.Messages)
         End Using
     End Sub
 
@@ -309,9 +347,11 @@ Public Class ManifestEntryTests
     End Sub
 
     <Fact>
-    Public Sub ChequeDateIsTodayPlusTheDays()
+    Public Sub ChequeDateIsTodayPlusTheDaysAndComesBackOnEdit()
         Using app As New TestApp
             app.Run(Sub()
+                        ' A machine that writes dates month first.
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                         Dim form = OpenScreen(app)
                         form.btnCreateNewManifest.PerformClick()
                         form.cbCheque.Checked = True
@@ -320,6 +360,12 @@ Public Class ManifestEntryTests
                         form.btnCompute.PerformClick()
                         Dim picker = CType(GetType(frmManifestEntry).GetField("_dtpChequeDate", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(form), DateTimePicker)
                         Assert.Equal(Today.AddDays(30), picker.Value.Date)
+                        picker.Value = New Date(2027, 1, 25)
+                        form.txtChequeAmount.Text = "40"
+                        AddLine(form, "2", "100000000001", "501", "40")
+                        picker.Value = Today
+                        ClickCell(form.dgvPackages, 8, 0)
+                        Assert.Equal(New Date(2027, 1, 25), picker.Value.Date)
                     End Sub)
             Assert.Equal({"ادخل عدد الايام"}, app.Messages)
         End Using

@@ -17,6 +17,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub FewerThanSixSettingsWarnAndSettingEightIsAddedOnce()
+        Using app As New TestApp
+            app.Execute("DELETE FROM Settings WHERE ID IN (6, 7)")
+            app.Run(Sub()
+                        app.Login("1002", "5678").Close()
+                        Assert.NotNull(app.Login("1002", "5678"))
+                    End Sub)
+            Assert.Equal({"New Settings are Missed In Db !! "}, app.Messages)
+            Assert.Equal({1, 2, 3, 4, 5, 8}, app.Query("SELECT ID FROM Settings ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MenusRefuseWithoutPermissionAndExitEnds()
         Using app As New TestApp
             app.Run(Sub()

@@ -43,12 +43,27 @@ Public Class TestApp
         Next
         config.Descendants("add").Single(Function(a) CStr(a.Attribute("key")) = "LocalDatabase").SetAttributeValue("value", Path.Combine(folder, "Alritra.db"))
         config.Save(file)
-        ' The test runner has read the config already, and Mono's RefreshSection does nothing, so
-        ' the cached configuration is dropped for the next read to load the file again.
-        Dim system As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        system.GetType().GetField("cfg", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(system, Nothing)
+        DropCachedConfig()
         Return free
     End Function
+
+    ''' <summary>
+    ''' The test runner has read the config already, and Mono's RefreshSection does nothing, so
+    ''' the cached configuration is dropped for the next read to load the file again.
+    ''' </summary>
+    Private Shared Sub DropCachedConfig()
+        Dim system As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        system.GetType().GetField("cfg", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(system, Nothing)
+    End Sub
+
+    ''' <summary>Points the update check at another address, until the next test's start.</summary>
+    Public Shared Sub UseVersionUrl(url As String)
+        Dim file As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+        Dim config As XDocument = XDocument.Load(file)
+        config.Descendants("add").Single(Function(a) CStr(a.Attribute("key")) = "VersionUrl").SetAttributeValue("value", url)
+        config.Save(file)
+        DropCachedConfig()
+    End Sub
 
     ''' <summary>
     ''' In-process the program's executable is the test host, so the fonts and logo that the build
@@ -227,6 +242,29 @@ Public Class TestApp
         If Not Directory.Exists(folder) OrElse Not Directory.Exists(labels) Then Return New List(Of String)
         Dim names = Directory.GetFiles(labels).Select(Function(f) Path.GetFileName(f)).ToList()
         Return Directory.GetFiles(folder).Where(Function(job) IO.File.GetLastWriteTime(job) >= Started AndAlso names.Any(Function(n) job.EndsWith("-" & n))).ToList()
+    End Function
+
+    ''' <summary>
+    ''' A label document's body in order: T a filled table, E an empty one, S a section break and
+    ''' P a page break.
+    ''' </summary>
+    Public Shared Function LabelLayout(file As String) As String
+        Dim w As XNamespace = "http://schemas.openxmlformats.org/wordprocessingml/2006/main"
+        Using zip = Compression.ZipFile.OpenRead(file), stream = zip.GetEntry("word/document.xml").Open()
+            Return String.Concat(XDocument.Load(stream).Root.Element(w + "body").Elements().Select(
+                Function(e)
+                    If e.Name = w + "tbl" Then Return If(e.Descendants(w + "t").Any(Function(t) t.Value <> "") OrElse e.Descendants(w + "drawing").Any(), "T", "E")
+                    If e.Descendants(w + "sectPr").Any() Then Return "S"
+                    Return If(e.Descendants(w + "br").Any(Function(b) CStr(b.Attribute(w + "type")) = "page"), "P", "")
+                End Function))
+        End Using
+    End Function
+
+    ''' <summary>The "Page x of y" lines of a PDF file, in page order, as pdftotext reads them.</summary>
+    Public Shared Function PageNumbers(file As String) As String()
+        Using pdftotext = Process.Start(New ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return Text.RegularExpressions.Regex.Matches(pdftotext.StandardOutput.ReadToEnd(), "Page \d+ of \d+").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Value).ToArray()
+        End Using
     End Function
 
     ''' <summary>The CUPS default printer, as lpstat reports it.</summary>
