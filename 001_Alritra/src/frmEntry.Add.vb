@@ -223,7 +223,7 @@ Partial Public Class frmEntry
             ' The ID is read here, so the thread prints this entry even when curRow is reassigned
             ' below to a return entry before the thread runs.
             Dim printID As Integer = curRow.ID
-            Dim t As New MyT(Sub() PrintBarcode(printID))
+            Dim t As New Threading.ThreadStart(Sub() PrintBarcode(printID))
             Dim th As New Threading.Thread(AddressOf t.Invoke)
             th.Start()
         End If
@@ -318,7 +318,7 @@ Partial Public Class frmEntry
             If AutoPrintBarcode Then
                 ' PubID is read here, when the thread is created, not when it runs.
                 Dim printID As Integer = PubID
-                Dim t As New MyT(Sub() PrintBarcode(printID))
+                Dim t As New Threading.ThreadStart(Sub() PrintBarcode(printID))
                 Dim th As New Threading.Thread(AddressOf t.Invoke)
                 th.Start()
             End If

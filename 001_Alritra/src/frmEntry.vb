@@ -92,9 +92,4 @@ Partial Public Class frmEntry
         InitializeComponent()
     End Sub
 
-    ''' <summary>
-    ''' A method without parameters, handed to a thread as its start.
-    ''' </summary>
-    Delegate Sub MyT()
-
 End Class
