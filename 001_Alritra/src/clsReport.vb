@@ -97,7 +97,7 @@ Public Class clsReport
         Private Template As PdfTemplate
         Private _headerText As String
         Private _ReportTitle As String
-        Private _CompanyProfileID As Integer
+        Private _ManifestNo As Integer
         Private _StartColumnIndex As Integer
         Private _Image As Image
         Private _cols As Integer
@@ -153,12 +153,12 @@ Public Class clsReport
                 _headerText = Value
             End Set
         End Property
-        Public Property CompanyProfileID() As Integer
+        Public Property ManifestNo() As Integer
             Get
-                Return _CompanyProfileID
+                Return _ManifestNo
             End Get
             Set(ByVal Value As Integer)
-                _CompanyProfileID = Value
+                _ManifestNo = Value
             End Set
         End Property
 
@@ -204,10 +204,10 @@ Public Class clsReport
             cb.ShowTextAligned(Element.ALIGN_RIGHT, "Page " & writer.PageNumber & " of", rect.Width / 2, 10, 0)
             cb.EndText()
             cb.AddTemplate(Template, rect.Width / 2 - 17, 10)
-            ' While CompanyProfileID is 0 the title cell is empty; the constructor never sets it.
+            ' While ManifestNo is 0 the title cell is empty; the constructor never sets it.
             ' For example, 125 gives "Manifest No [125]".
             Dim reportTitleCell As PdfPCell = New PdfPCell(New Paragraph(New Phrase(10,
-                                                    IIf(CompanyProfileID = 0, "", "Manifest No [" & CompanyProfileID & "]"), fntp)))
+                                                    IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]"), fntp)))
 
             reportTitleCell.Border = iTextSharp.text.Rectangle.NO_BORDER
             reportTitleCell.Colspan = 3

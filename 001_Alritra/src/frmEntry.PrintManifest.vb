@@ -58,7 +58,7 @@ Partial Public Class frmEntry
             PDFevent.StartColumnIndex = 0
             ' lblManifestNo holds the number the export returned. It is empty after a print and in
             ' the Excel export, and Val then gives 0, which leaves the title empty.
-            PDFevent.CompanyProfileID = Val(lblManifestNo.Text)
+            PDFevent.ManifestNo = Val(lblManifestNo.Text)
             ' The header table is built before Open and handed to the page event, so the totals
             ' must be final before the document is built.
             PDFevent.pdfTable = getPageHeader(CourierName)

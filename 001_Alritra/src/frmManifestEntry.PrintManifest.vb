@@ -326,7 +326,7 @@ Partial Public Class frmManifestEntry
             Dim evnt As New clsReport.PDFevent
             evnt.StartColumnIndex = 0
 
-            evnt.CompanyProfileID = txtManifestNo.Text
+            evnt.ManifestNo = txtManifestNo.Text
             evnt.pdfTable = getPageHeader(courierName)
 
             ' True selects the 13-column landscape table; otherwise the portrait table is used.

@@ -112,7 +112,7 @@ Public Class clsReport
         Private _headerText As String
 
         Private _ReportTitle As String
-        Private _CompanyProfileID As Integer
+        Private _ManifestNo As Integer
         Private _StartColumnIndex As Integer
         Private _Image As Image
 
@@ -182,12 +182,12 @@ Public Class clsReport
         ''' Shown in the header as the manifest number: 1045 gives "Manifest No [1045]", and 0
         ''' leaves the header text empty.
         ''' </summary>
-        Public Property CompanyProfileID As Integer
+        Public Property ManifestNo As Integer
             Get
-                Return _CompanyProfileID
+                Return _ManifestNo
             End Get
             Set(value As Integer)
-                _CompanyProfileID = value
+                _ManifestNo = value
             End Set
         End Property
 
@@ -246,7 +246,7 @@ Public Class clsReport
             cb.AddTemplate(template, pageSize.Width / 2 - 17, 10)
 
             'Add the Header text
-            Dim masterHeaderText As New PdfPCell(New Paragraph(New iTextSharp.text.Phrase(10, CStr(IIf(CompanyProfileID = 0, "", "Manifest No [" & CompanyProfileID & "]")), font8)))
+            Dim masterHeaderText As New PdfPCell(New Paragraph(New iTextSharp.text.Phrase(10, CStr(IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]")), font8)))
             masterHeaderText.Border = 0
             masterHeaderText.Colspan = 3
             masterHeaderText.Padding = 10
