@@ -57,8 +57,8 @@ Partial Public Class frmEntry
                 ' none follows the last one.
                 If iCount > 1 Then doc.InsertSectionPageBreak()
                 Dim Address As String = ""
-                Dim Cash As String = ""
-                Dim Pieces As String = "طرد:"
+                Dim PaymentText As String = ""
+                Dim PiecesText As String = "طرد:"
                 Dim CustName As String = ""
 
 
@@ -72,17 +72,17 @@ Partial Public Class frmEntry
                 ' 0.25 gives ".25", and 0 gives an empty string. The slash in the date pattern is
                 ' the current culture's date separator.
                 If row.Cheque Then
-                    If Cash.Trim.Length = 0 Then
-                        Cash = "شيك:" & row.ChequeVAl.ToString("#.###") & " - " & row.ChequeDate.ToString("dd/MM/yyyy")
+                    If PaymentText.Trim.Length = 0 Then
+                        PaymentText = "شيك:" & row.ChequeVAl.ToString("#.###") & " - " & row.ChequeDate.ToString("dd/MM/yyyy")
                     Else
-                        Cash = Cash & ",شيك:" & row.ChequeVAl.ToString("#.###") & " - " & row.ChequeDate.ToString("dd/MM/yyyy")
+                        PaymentText = PaymentText & ",شيك:" & row.ChequeVAl.ToString("#.###") & " - " & row.ChequeDate.ToString("dd/MM/yyyy")
                     End If
 
                 ElseIf row.Cash Then
-                    If Cash.Trim.Length = 0 Then
-                        Cash = "كاش:" & row.CashVal.ToString("#.###")
+                    If PaymentText.Trim.Length = 0 Then
+                        PaymentText = "كاش:" & row.CashVal.ToString("#.###")
                     Else
-                        Cash = Cash & ",كاش:" & row.CashVal.ToString("#.###")
+                        PaymentText = PaymentText & ",كاش:" & row.CashVal.ToString("#.###")
                     End If
 
                 End If
@@ -102,17 +102,17 @@ Partial Public Class frmEntry
 
                 Invoice = Invoice & row.InvoiceNo.ToString
 
-                Dim bcode As String
+                Dim imagePath As String
                 ' AddImage below receives this string as an image file path, so getBarcode must
                 ' return the path of a readable image. bcodeNUM keeps the raw value that is
                 ' printed under the picture.
-                bcode = getBarcode(row.Barcode.ToString)
+                imagePath = getBarcode(row.Barcode.ToString)
                 Dim bcodeNUM As String = row.Barcode.ToString()
                 doc.PageLayout.Orientation = Orientation.Portrait ' just set orientation
                 ' Setting 7 picks the layout. True gives the taller 8-row label with route and
                 ' notes rows on the larger page, and false gives the 6-row label.
-                Dim HeaderType As Boolean = If(New SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
-                If HeaderType Then
+                Dim RouteAppear As Boolean = If(New SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+                If RouteAppear Then
                     doc.MarginTop = 2.88
                     doc.MarginBottom = 0
                     doc.MarginLeft = 15.12
@@ -130,8 +130,8 @@ Partial Public Class frmEntry
 
 
                 Dim t As Xceed.Document.NET.Table
-                If HeaderType Then
-                    ' The row count must match HeaderType, because rows 6 and 7 are filled only in
+                If RouteAppear Then
+                    ' The row count must match RouteAppear, because rows 6 and 7 are filled only in
                     ' the 8-row layout. Every InsertTable call below repeats this same choice.
                     t = doc.InsertTable(8, 2)
                 Else
@@ -142,9 +142,9 @@ Partial Public Class frmEntry
                 t.AutoFit = AutoFit.ColumnWidth
 
                 Dim PiecesNum As Integer = 1
-                ' B is a transparent border used to hide cell edges. The visible lines are set
-                ' with explicit black borders.
-                Dim B As New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
+                ' This transparent border hides cell edges. The visible lines are set with
+                ' explicit black borders.
+                Dim border As New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
 
                 Try
                     Dim C As New CustomersTableAdapter
@@ -170,8 +170,8 @@ Partial Public Class frmEntry
                     t.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                     t.Rows(0).Cells(0).MarginLeft = 5
                     t.Rows(0).Cells(0).Width = 50
-                    t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                    t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                    t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                    t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                     t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -179,9 +179,9 @@ Partial Public Class frmEntry
                     t.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     t.Rows(0).Cells(1).MarginRight = 5
-                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
-                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
+                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                     ' Merging keeps the second cell's empty paragraph. Removing it leaves one
@@ -192,9 +192,9 @@ Partial Public Class frmEntry
                     t.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                     t.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(1).Cells(0).Paragraphs(0).Bold()
-                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                    t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.six, 1, Color.Black))
 
 
@@ -211,7 +211,7 @@ Partial Public Class frmEntry
 
 
                     'INvoice No
-                    t.Rows(2).Cells(0).Paragraphs(0).Append(Pieces.Trim & row.Pieces.ToString & "/" & PiecesNum).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
+                    t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim & row.Pieces.ToString & "/" & PiecesNum).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
                     t.Rows(2).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(2).Cells(0).Paragraphs(0).Bold()
 
@@ -219,50 +219,50 @@ Partial Public Class frmEntry
 
 
 
-                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                    t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                     ' Each label adds the barcode image to the document again and sizes its own
                     ' picture.
-                    Dim BarCodeImg As Image = doc.AddImage(bcode)
+                    Dim BarCodeImg As Image = doc.AddImage(imagePath)
                     Dim BarcodePicture As Picture = BarCodeImg.CreatePicture()
                     BarcodePicture.Width = 110
                     BarcodePicture.Height = 15
                     t.Rows(3).MergeCells(0, 1)
                     t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
-                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                    t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                     t.Rows(4).MergeCells(0, 1)
                     t.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(9).Alignment = 1
                     t.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                    t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                     t.Rows(5).MergeCells(0, 1)
                     t.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(5).Cells(0).Paragraphs(0).Append(Cash.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                    t.Rows(5).Cells(0).Paragraphs(0).Append(PaymentText.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
                     t.Rows(5).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                    t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
-                    If HeaderType Then
+                    If RouteAppear Then
                         t.Rows(6).MergeCells(0, 1)
                         t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
                         t.Rows(6).Cells(0).Paragraphs(0).Append(RouteTxt).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
                         t.Rows(6).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                         t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
 
 
@@ -271,9 +271,9 @@ Partial Public Class frmEntry
                         t.Rows(7).Cells(0).Paragraphs(0).Append(row.Notes).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
                         t.Rows(7).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         t.Rows(7).Cells(0).Paragraphs(0).Direction = Direction.RightToLeft
-                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                         t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     End If
                     ' The next page and table are added only between labels, never after the last
@@ -286,7 +286,7 @@ Partial Public Class frmEntry
                         doc.InsertParagraph().InsertPageBreakBeforeSelf()
                         doc.Paragraphs.Last.Remove(False)
 
-                        If HeaderType Then
+                        If RouteAppear Then
                             t = doc.InsertTable(8, 2)
                         Else
                             t = doc.InsertTable(6, 2)
@@ -306,7 +306,7 @@ Partial Public Class frmEntry
                     doc.InsertSectionPageBreak()
                     For PASSES As Integer = 0 To 1
                         Dim T4 As Table
-                        If HeaderType Then
+                        If RouteAppear Then
                             T4 = doc.InsertTable(8, 2)
                         Else
                             T4 = doc.InsertTable(6, 2)
@@ -319,8 +319,8 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).MarginLeft = 5
                         T4.Rows(0).Cells(0).Width = 50
-                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -328,9 +328,9 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                         T4.Rows(0).Cells(1).MarginRight = 5
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                         T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                         T4.Rows(1).MergeCells(0, 1)
@@ -339,46 +339,46 @@ Partial Public Class frmEntry
                         T4.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                         T4.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(1).Cells(0).Paragraphs(0).Bold()
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
 
                         T4.Rows(2).MergeCells(0, 1)
                         T4.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
 
-                        Dim BarCodeImg As Image = doc.AddImage(bcode)
+                        Dim BarCodeImg As Image = doc.AddImage(imagePath)
                         Dim BarcodePicture As Picture = BarCodeImg.CreatePicture()
                         BarcodePicture.Width = 110
                         BarcodePicture.Height = 15
                         T4.Rows(3).MergeCells(0, 1)
                         T4.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                         T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                         T4.Rows(4).MergeCells(0, 1)
                         T4.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                         T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
                         T4.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
 
                         T4.Rows(5).MergeCells(0, 1)
 
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                         ' A section break goes between the two controlled labels.
                         If PASSES = 0 Then doc.InsertSectionPageBreak()
@@ -390,7 +390,7 @@ Partial Public Class frmEntry
                 If row.IsRefund Then
                     doc.InsertParagraph().InsertPageBreakBeforeSelf()
                     doc.Paragraphs.Last.Remove(False)
-                    If HeaderType Then
+                    If RouteAppear Then
                         t = doc.InsertTable(8, 2)
                     Else
                         t = doc.InsertTable(6, 2)
@@ -410,8 +410,8 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).MarginLeft = 5
                         T4.Rows(0).Cells(0).Width = 50
-                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -419,9 +419,9 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                         T4.Rows(0).Cells(1).MarginRight = 5
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                         T4.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
 
@@ -431,46 +431,46 @@ Partial Public Class frmEntry
                         T4.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                         T4.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(1).Cells(0).Paragraphs(0).Bold()
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
 
                         T4.Rows(2).MergeCells(0, 1)
                         T4.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
 
-                        Dim BarCodeImg As Image = doc.AddImage(bcode)
+                        Dim BarCodeImg As Image = doc.AddImage(imagePath)
                         Dim BarcodePicture As Picture = BarCodeImg.CreatePicture()
                         BarcodePicture.Width = 110
                         BarcodePicture.Height = 15
                         T4.Rows(3).MergeCells(0, 1)
                         T4.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                         T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                         T4.Rows(4).MergeCells(0, 1)
                         T4.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                         T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
                         T4.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
 
                         T4.Rows(5).MergeCells(0, 1)
 
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, B)
-                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, B)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
+                        T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
                         T4.Rows(5).Cells(0).Paragraphs(0).Append(row.CustomerName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = 1
                         ' The same rule as for piece labels applies here: a break goes only
@@ -478,7 +478,7 @@ Partial Public Class frmEntry
                         If z < row.Pieces + ExtraBarcode Then
                             doc.InsertParagraph().InsertPageBreakBeforeSelf()
                             doc.Paragraphs.Last.Remove(False)
-                            If HeaderType Then
+                            If RouteAppear Then
                                 t = doc.InsertTable(8, 2)
                             Else
                                 t = doc.InsertTable(6, 2)

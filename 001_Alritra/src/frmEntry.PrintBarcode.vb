@@ -16,8 +16,8 @@ Partial Public Class frmEntry
         ' Invoice IDs are matched by absolute value, so a negative ID given by a caller finds the
         ' same row as its positive form.
         ID = Math.Abs(ID)
-        Dim allText As String = "طرد:"
-        Dim ChequeText As String = ""
+        Dim PiecesText As String = "طرد:"
+        Dim PaymentText As String = ""
         Dim CanPrint As Boolean = True
         Dim newInv As DAL2.InvoicesRow
         Try
@@ -56,30 +56,30 @@ Partial Public Class frmEntry
         ' Only one payment kind is shown, in the order cheque, cash, collecting. An invoice with
         ' none of the three flags gets an empty payment row.
         If newInv.Cheque = True Then
-            If ChequeText.Trim.Length = 0 Then
+            If PaymentText.Trim.Length = 0 Then
                 ' The format "#.###" keeps up to three decimals and drops zeros around the point:
                 ' 12.5 gives "12.5", 0.25 gives ".25", and 0 gives an empty string.
-                ChequeText = "شيك:" & newInv.ChequeVAl.ToString("#.###") & " - " & newInv.ChequeDate.ToString("dd/MM/yyyy")
+                PaymentText = "شيك:" & newInv.ChequeVAl.ToString("#.###") & " - " & newInv.ChequeDate.ToString("dd/MM/yyyy")
             Else
-                ChequeText = ChequeText & ",شيك:" & newInv.ChequeVAl.ToString("#.###") & " - " & newInv.ChequeDate.ToString("dd/MM/yyyy")
+                PaymentText = PaymentText & ",شيك:" & newInv.ChequeVAl.ToString("#.###") & " - " & newInv.ChequeDate.ToString("dd/MM/yyyy")
             End If
         ElseIf newInv.Cash = True Then
-            If ChequeText.Trim.Length = 0 Then
-                ChequeText = "كاش:" & newInv.CashVal.ToString("#.###")
+            If PaymentText.Trim.Length = 0 Then
+                PaymentText = "كاش:" & newInv.CashVal.ToString("#.###")
             Else
-                ChequeText = ChequeText & ",كاش:" & newInv.CashVal.ToString("#.###")
+                PaymentText = PaymentText & ",كاش:" & newInv.CashVal.ToString("#.###")
             End If
         ElseIf newInv.Collecting = True Then
-            If ChequeText.Trim.Length = 0 Then
-                ChequeText = "تحصيل:" & newInv.CollectingVal.ToString("#.###")
+            If PaymentText.Trim.Length = 0 Then
+                PaymentText = "تحصيل:" & newInv.CollectingVal.ToString("#.###")
             Else
-                ChequeText = ChequeText & ",تحصيل:" & newInv.CollectingVal.ToString("#.###")
+                PaymentText = PaymentText & ",تحصيل:" & newInv.CollectingVal.ToString("#.###")
             End If
 
         End If
         ' The returned value is passed to AddImage for every label, so each label adds its own
         ' copy of the barcode image.
-        Dim img__1 As String = getBarcode(newInv.Barcode)
+        Dim imagePath As String = getBarcode(newInv.Barcode)
         Dim barc As String = newInv.Barcode
         ' The random suffix makes repeated prints of one barcode get different file names, unless
         ' the number repeats.
@@ -94,8 +94,8 @@ Partial Public Class frmEntry
         ' Setting 7 chooses the taller layout with eight table rows, which adds route and notes.
         ' Without a row for it, the layout falls back to six rows. The lookup runs twice when the
         ' row exists.
-        Dim isOr As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Item(0).sValue, 0)
-        If isOr Then
+        Dim RouteAppear As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Item(0).sValue, 0)
+        If RouteAppear Then
             doc.MarginTop = 2.88F
             doc.MarginBottom = 0.0F
             doc.MarginLeft = 15.12F
@@ -110,16 +110,16 @@ Partial Public Class frmEntry
             doc.PageWidth = 170.07F
             doc.PageHeight = 113.3F
         End If
-        ' The row count must match isOr, because rows 6 and 7 are only filled when isOr is true. A
-        ' six-row table there would throw.
+        ' The row count must match RouteAppear, because rows 6 and 7 are only filled when
+        ' RouteAppear is true. A six-row table there would throw.
         Dim t As Xceed.Document.NET.Table
-        If isOr Then
+        If RouteAppear Then
             t = doc.InsertTable(8, 2)
         Else
             t = doc.InsertTable(6, 2)
         End If
         t.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
-        Dim extra = 1
+        Dim PiecesNum = 1
         ' Cells that use this border get invisible edges. The black borders set per cell draw the
         ' only visible separators.
         Dim border As New Xceed.Document.NET.Border(Xceed.Document.NET.BorderStyle.Tcbs_single, Xceed.Document.NET.BorderSize.one, 1, System.Drawing.Color.Transparent)
@@ -190,7 +190,7 @@ Partial Public Class frmEntry
                     t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
-                    Dim img As Xceed.Document.NET.Image = doc.AddImage(img__1)
+                    Dim img As Xceed.Document.NET.Image = doc.AddImage(imagePath)
                     Dim p As Xceed.Document.NET.Picture = img.CreatePicture
                     p.Width = 110
                     p.Height = 15
@@ -219,8 +219,8 @@ Partial Public Class frmEntry
                     t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                     t.Rows(5).Cells(0).Paragraphs(0).Append(customerName).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(12).Alignment = Xceed.Document.NET.Alignment.center
 
-                    ' Rows 6 and 7 exist only in the eight-row table created when isOr is true.
-                    If isOr Then
+                    ' Rows 6 and 7 exist only in the eight-row table created when RouteAppear is true.
+                    If RouteAppear Then
                         t.Rows(6).MergeCells(0, 1)
                         t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
                         t.Rows(6).Cells(0).Paragraphs(0).Append(Routedata).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.center
@@ -250,7 +250,7 @@ Partial Public Class frmEntry
                         ' front of it.
                         doc.InsertParagraph().InsertPageBreakBeforeSelf()
                         doc.Paragraphs.Last.Remove(False)
-                        If isOr Then
+                        If RouteAppear Then
                             t = doc.InsertTable(8, 2)
                         Else
                             t = doc.InsertTable(6, 2)
@@ -298,15 +298,15 @@ Partial Public Class frmEntry
                 ' The counter after "/" follows the label number up to Pieces, then stays at
                 ' Pieces. With 3 pieces and 4 labels, the counters read 3/1, 3/2, 3/3, 3/3.
                 If i < CInt(newInv.Pieces.ToString) Then
-                    extra = i
+                    PiecesNum = i
                 Else
-                    extra = newInv.Pieces
+                    PiecesNum = newInv.Pieces
                 End If
                 t.Rows(2).MergeCells(0, 1)
                 t.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
                 ' This row shows the piece count, the counter and the invoice number, joined with
                 ' " - ".
-                t.Rows(2).Cells(0).Paragraphs(0).Append(allText.Trim & newInv.Pieces.ToString & "/" & extra).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Xceed.Document.NET.Alignment.center
+                t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim & newInv.Pieces.ToString & "/" & PiecesNum).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Xceed.Document.NET.Alignment.center
                 t.Rows(2).Cells(0).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
                 t.Rows(2).Cells(0).Paragraphs(0).Bold(True)
 
@@ -316,7 +316,7 @@ Partial Public Class frmEntry
                 t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                 t.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(Xceed.Document.NET.BorderStyle.Tcbs_single, Xceed.Document.NET.BorderSize.eight, 1, System.Drawing.Color.Black))
 
-                Dim img As Xceed.Document.NET.Image = doc.AddImage(img__1)
+                Dim img As Xceed.Document.NET.Image = doc.AddImage(imagePath)
                 Dim p As Xceed.Document.NET.Picture = img.CreatePicture
                 p.Width = 110
                 p.Height = 15
@@ -340,14 +340,14 @@ Partial Public Class frmEntry
 
                 t.Rows(5).MergeCells(0, 1)
                 t.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
-                t.Rows(5).Cells(0).Paragraphs(0).Append(ChequeText.Trim).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.center
+                t.Rows(5).Cells(0).Paragraphs(0).Append(PaymentText.Trim).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.center
                 t.Rows(5).Cells(0).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
                 t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                 t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
                 t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                 t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(Xceed.Document.NET.BorderStyle.Tcbs_single, Xceed.Document.NET.BorderSize.one, 1, System.Drawing.Color.Black))
 
-                If isOr Then
+                If RouteAppear Then
                     t.Rows(6).MergeCells(0, 1)
                     t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(6).Cells(0).Paragraphs(0).Append(Routedata).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.center
@@ -373,7 +373,7 @@ Partial Public Class frmEntry
                 If i < newInv.Pieces + ExtraBarcode Then
                     doc.InsertParagraph().InsertPageBreakBeforeSelf()
                     doc.Paragraphs.Last.Remove(False)
-                    If isOr Then
+                    If RouteAppear Then
                         t = doc.InsertTable(8, 2)
                     Else
                         t = doc.InsertTable(6, 2)
@@ -387,7 +387,7 @@ Partial Public Class frmEntry
                 ' One controlled label is made per piece, with no ExtraBarcode labels. When Pieces
                 ' is 0 this branch is never reached.
                 For i As Integer = 1 To newInv.Pieces
-                    ' Controlled labels always use the six-row table, whatever isOr says. They
+                    ' Controlled labels always use the six-row table, whatever RouteAppear says. They
                     ' have no route, notes or payment rows.
                     Dim t2 As Xceed.Document.NET.Table = doc.InsertTable(6, 2)
                     t2.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
@@ -431,7 +431,7 @@ Partial Public Class frmEntry
                     t2.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                     t2.Rows(2).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
-                    Dim i2 As Xceed.Document.NET.Image = doc.AddImage(img__1)
+                    Dim i2 As Xceed.Document.NET.Image = doc.AddImage(imagePath)
                     Dim p2 As Xceed.Document.NET.Picture = i2.CreatePicture
                     p2.Width = 110
                     p2.Height = 15

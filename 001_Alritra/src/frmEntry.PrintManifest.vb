@@ -265,13 +265,13 @@ Partial Public Class frmEntry
                 custName = row.CustomerName
             End If
 
-            Dim pices As String = CStr(row.Pieces)
-            Dim Invo As String = CStr(row.InvoiceNo)
+            Dim pieces As String = CStr(row.Pieces)
+            Dim invoiceNo As String = CStr(row.InvoiceNo)
             Dim total As Double = CDbl(row.InvoiceTotal)
             ' IIf is an ordinary function, so row.CashVal is read even when row.Cash is False. A
             ' DBNull CashVal therefore throws for non-cash rows too, and the rest of the table is
             ' not built.
-            Dim caash As Double = CDbl(IIf(row.Cash, row.CashVal, 0))
+            Dim cash As Double = CDbl(IIf(row.Cash, row.CashVal, 0))
             ' Only the name cell is set right-to-left; numbers and barcodes keep the default
             ' direction.
             invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, cnt.ToString, notizFont))
@@ -293,13 +293,13 @@ Partial Public Class frmEntry
             invCell.RunDirection = iTextSharp.text.pdf.PdfWriter.RUN_DIRECTION_RTL
             invTable.AddCell(invCell)
 
-            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, pices, notizFont))
+            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, pieces, notizFont))
             invCell.VerticalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.HorizontalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.Padding = 5
             invTable.AddCell(invCell)
 
-            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, Invo, notizFont))
+            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, invoiceNo, notizFont))
             invCell.VerticalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.HorizontalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.Padding = 5
@@ -313,7 +313,7 @@ Partial Public Class frmEntry
             invCell.Padding = 5
             invTable.AddCell(invCell)
 
-            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, caash.ToString("#.###"), notizFont))
+            invCell = New iTextSharp.text.pdf.PdfPCell(New iTextSharp.text.Phrase(10, cash.ToString("#.###"), notizFont))
             invCell.VerticalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.HorizontalAlignment = iTextSharp.text.pdf.PdfPCell.ALIGN_CENTER
             invCell.Padding = 5

@@ -74,12 +74,12 @@ Partial Public Class frmManifestEntry
                 Dim notFound As Boolean
 
                 notFound = True
-                For Each jsonObejctCustomer As JObject In jsonCustomersArray
+                For Each jsonObjectCustomer As JObject In jsonCustomersArray
                     ' The loop does not stop at a match, so if an ID appears twice the last name
                     ' wins. Non-numeric input makes CInt throw, and the Catch then clears the
                     ' fields as for an unknown number.
-                    If CInt(jsonObejctCustomer("ID")) = CInt(txtCustomerNo.Text) Then
-                        txtCustomerName.Text = CStr(jsonObejctCustomer("cName"))
+                    If CInt(jsonObjectCustomer("ID")) = CInt(txtCustomerNo.Text) Then
+                        txtCustomerName.Text = CStr(jsonObjectCustomer("cName"))
                         lsbCustomers.Visible = False
                         notFound = False
                     End If

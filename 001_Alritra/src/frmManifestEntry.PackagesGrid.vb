@@ -210,9 +210,9 @@ Partial Public Class frmManifestEntry
             ' The details form is built on a separate thread with the row ID captured. The click
             ' handler returns without waiting for it.
             Dim showPackageDetail = Sub()
-                                        Dim vm As New frmPackagesDetails
-                                        vm.ManifestDetailsID = ID
-                                        vm.PackageDetail()
+                                        Dim frm As New frmPackagesDetails
+                                        frm.ManifestDetailsID = ID
+                                        frm.PackageDetail()
                                     End Sub
             Dim newThread As System.Threading.Thread
             newThread =

@@ -119,18 +119,18 @@ Partial Public Class frmManifestEntry
         ' later row one column over.
         For i As Integer = 0 To MainjsonObject("ManifestDetailsList").Count - 1
             Dim jsonObject As JObject = CType(MainjsonObject("ManifestDetailsList")(i), JObject)
-            Dim bcno As String = jsonObject("BarcodeNo").ToString()
-            Dim cstmname As String = ""
-            Dim cstmAddress As String = ""
+            Dim BarcodeNo As String = jsonObject("BarcodeNo").ToString()
+            Dim CustomerName As String = ""
+            Dim Address As String = ""
 
             ' The address is looked up only when CustomerName is blank and CustomerIDInClient is
             ' present. Any lookup failure is swallowed and leaves the address empty, and the row
             ' still prints.
             Try
                 If Not String.IsNullOrEmpty(jsonObject("CustomerIDInClient")) And jsonObject("CustomerName").ToString().Trim().Length = 0 Then
-                    Dim pk = New Alritra.DAL2TableAdapters.CustomersTableAdapter().GetDataBy_ID(jsonObject("CustomerIDInClient"))
-                    If pk.Rows.Count > 0 Then
-                        cstmAddress = pk(0).cAddress
+                    Dim dtCustomers = New Alritra.DAL2TableAdapters.CustomersTableAdapter().GetDataBy_ID(jsonObject("CustomerIDInClient"))
+                    If dtCustomers.Rows.Count > 0 Then
+                        Address = dtCustomers(0).cAddress
 
                     End If
                 End If
@@ -141,49 +141,49 @@ Partial Public Class frmManifestEntry
             ' appended after " - ". For example, both names empty with address "Main St" gives " -
             ' Main St".
             If jsonObject("CustomerNameInClient").ToString().Length > 0 And jsonObject("CustomerName").ToString().Trim().Length = 0 Then
-                cstmname = jsonObject("CustomerNameInClient")
+                CustomerName = jsonObject("CustomerNameInClient")
             Else
-                cstmname = jsonObject("CustomerName").ToString() & IIf(cstmAddress.Length > 0, " - " & cstmAddress, "")
+                CustomerName = jsonObject("CustomerName").ToString() & IIf(Address.Length > 0, " - " & Address, "")
             End If
 
-            Dim ppck As String = jsonObject("PackagePeices").ToString()
-            Dim invn As String = jsonObject("InvoiceNo").ToString()
-            Dim invAmnt As Double = jsonObject("InvoiceAmount")
-            Dim csAmnt As Double = jsonObject("CashAmount")
+            Dim PackagePeices As String = jsonObject("PackagePeices").ToString()
+            Dim InvoiceNo As String = jsonObject("InvoiceNo").ToString()
+            Dim InvoiceAmount As Double = jsonObject("InvoiceAmount")
+            Dim CashAmount As Double = jsonObject("CashAmount")
             cell = New PdfPCell(New Phrase(10, counter.ToString(), FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             pdfTable.AddCell(cell)
-            cell = New PdfPCell(New Phrase(10, bcno, FFont))
+            cell = New PdfPCell(New Phrase(10, BarcodeNo, FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             pdfTable.AddCell(cell)
-            cell = New PdfPCell(New Phrase(10, cstmname, FFont))
+            cell = New PdfPCell(New Phrase(10, CustomerName, FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
             pdfTable.AddCell(cell)
-            cell = New PdfPCell(New Phrase(10, ppck, FFont))
+            cell = New PdfPCell(New Phrase(10, PackagePeices, FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             pdfTable.AddCell(cell)
-            cell = New PdfPCell(New Phrase(10, invn, FFont))
+            cell = New PdfPCell(New Phrase(10, InvoiceNo, FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             pdfTable.AddCell(cell)
             ' "#.###" prints up to three decimals and no forced digits: 12.5 gives "12.5", 0.25
             ' gives ".25", and 0 gives an empty cell.
-            cell = New PdfPCell(New Phrase(10, invAmnt.ToString("#.###"), FFont))
+            cell = New PdfPCell(New Phrase(10, InvoiceAmount.ToString("#.###"), FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
             pdfTable.AddCell(cell)
-            cell = New PdfPCell(New Phrase(10, csAmnt.ToString("#.###"), FFont))
+            cell = New PdfPCell(New Phrase(10, CashAmount.ToString("#.###"), FFont))
             cell.VerticalAlignment = 1
             cell.HorizontalAlignment = 1
             cell.Padding = 5
@@ -347,31 +347,31 @@ Partial Public Class frmManifestEntry
         For Each r As DataGridViewRow In dgvPackages.Rows
             r.DefaultCellStyle.BackColor = Nothing
         Next
-        Dim br As Boolean = True
+        Dim notFound As Boolean = True
         ' A row turns red when any one of the three filters matches its cell exactly. An empty
-        ' filter matches rows whose cell is empty. br stays True only when no row matched.
+        ' filter matches rows whose cell is empty. notFound stays True only when no row matched.
         For Each r As DataGridViewRow In dgvPackages.Rows
             If r.IsNewRow = False Then
                 ' The indexes assume barcode in column 1, customer name in column 2 and invoice
                 ' number in column 4. Reordering grid columns changes what is searched.
                 If r.Cells(1).Value.ToString = BarcodeFilter Then
                     r.DefaultCellStyle.BackColor = Color.Red
-                    br = False
+                    notFound = False
 
                 End If
                 If r.Cells(2).Value.ToString = CustomerNameFilter Then
                     r.DefaultCellStyle.BackColor = Color.Red
-                    br = False
+                    notFound = False
 
                 End If
                 If r.Cells(4).Value.ToString = InvoiceNoFilter Then
                     r.DefaultCellStyle.BackColor = Color.Red
-                    br = False
+                    notFound = False
                 End If
             End If
 
         Next
-        If br = True Then
+        If notFound = True Then
             MessageBox.Show("لم يتم العثور ")
         End If
     End Sub
@@ -392,16 +392,16 @@ Partial Public Class frmManifestEntry
 
             ' The text is wrapped in % for a LIKE contains-match, so "ali" is sent as "%ali%". The
             ' service call and JSON parse sit outside the Try, so their failures reach the caller.
-            Dim rest As String = web.getCustomers(UserName, Password, "%" & txtCustomerNameFilter.Text & "%")
-            Dim joResponse As JObject = JObject.Parse(rest)
+            Dim jsonString As String = web.getCustomers(UserName, Password, "%" & txtCustomerNameFilter.Text & "%")
+            Dim joResponse As JObject = JObject.Parse(jsonString)
             Try
-                Dim ojObject As JArray = CType(joResponse("Customers"), JArray)
+                Dim jsonCustomersArray As JArray = CType(joResponse("Customers"), JArray)
                 ' DisplayMember and ValueMember are set before DataSource so the list binds once
                 ' with the right fields.
                 lsbCustomerFilter.DisplayMember = "cName"
                 lsbCustomerFilter.ValueMember = "ID"
-                lsbCustomerFilter.DataSource = ojObject
-                If (ojObject.Count > 0) Then
+                lsbCustomerFilter.DataSource = jsonCustomersArray
+                If (jsonCustomersArray.Count > 0) Then
                     lsbCustomerFilter.Visible = True
                 Else
                     lsbCustomerFilter.Visible = False
@@ -410,11 +410,11 @@ Partial Public Class frmManifestEntry
 
             End Try
         Else
-            Dim pk = New Alritra.DAL2TableAdapters.CustomersTableAdapter().GetDataBy_Name("%" & txtCustomerNameFilter.Text & "%")
+            Dim dtCustomers = New Alritra.DAL2TableAdapters.CustomersTableAdapter().GetDataBy_Name("%" & txtCustomerNameFilter.Text & "%")
             lsbCustomerFilter.DisplayMember = "cName"
             lsbCustomerFilter.ValueMember = "ID"
-            lsbCustomerFilter.DataSource = pk
-            If (pk.Rows.Count > 0) Then
+            lsbCustomerFilter.DataSource = dtCustomers
+            If (dtCustomers.Rows.Count > 0) Then
                 lsbCustomerFilter.Visible = True
             Else
                 lsbCustomerFilter.Visible = False

@@ -67,9 +67,9 @@ Partial Public Class frmManifestEntry
             Dim Package As JObject = Manifest("ManifestDetailsList")(i)
             Dim CustomerAddress As String = ""
             ' Default route text kept when the customer has no route or the lookup fails.
-            Dim CustomerRout As String = "R: غير متوفر"
-            Dim RecivedFrom As String = "طرد:"
-            Dim Config As String = ""
+            Dim RouteTxt As String = "R: غير متوفر"
+            Dim PiecesText As String = "طرد:"
+            Dim CustomerName As String = ""
             ' Lookup errors are swallowed. The label still prints with an empty address and the
             ' default route text.
             Try
@@ -83,9 +83,9 @@ Partial Public Class frmManifestEntry
                     If DAL_CustomerRoutes.Rows.Count > 0 Then
                         ' Builds e.g. "R: 12 " and then appends the route name. If reading Name
                         ' throws, the text keeps only the ID.
-                        CustomerRout = "R: " & DAL_CustomerRoutes(0).RouteID.ToString & " "
+                        RouteTxt = "R: " & DAL_CustomerRoutes(0).RouteID.ToString & " "
                         Try
-                            CustomerRout = CustomerRout & DAL_CustomerRoutes(0).Name
+                            RouteTxt = RouteTxt & DAL_CustomerRoutes(0).Name
                         Catch ex As Exception
 
                         End Try
@@ -124,8 +124,8 @@ Partial Public Class frmManifestEntry
             End If
             t.AutoFit = AutoFit.ColumnWidth
 
-            Dim PackageCount As Integer = 1
-            Dim border1 As Border = New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
+            Dim PiecesNum As Integer = 1
+            Dim border As Border = New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
 
             Try
                 ' The address is looked up again only when CustomerName is blank. In that case the
@@ -144,9 +144,9 @@ Partial Public Class frmManifestEntry
             ' Otherwise the label shows "Name - Address", or just the name when no address was
             ' found.
             If Package("CustomerNameInClient").ToString.Length > 0 And Package("CustomerName").ToString.Trim.Length = 0 Then
-                Config = Package("CustomerNameInClient")
+                CustomerName = Package("CustomerNameInClient")
             Else
-                Config = Package("CustomerName").ToString & IIf(CustomerAddress.Length > 0, " - " + CustomerAddress, "")
+                CustomerName = Package("CustomerName").ToString & IIf(CustomerAddress.Length > 0, " - " + CustomerAddress, "")
             End If
 
             ' Total labels for the package, e.g. 3 pieces with ExtraBarcode 1 gives 4. A
@@ -158,8 +158,8 @@ Partial Public Class frmManifestEntry
                 t.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                 t.Rows(0).Cells(0).MarginLeft = 5
                 t.Rows(0).Cells(0).Width = 50
-                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                 t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                 t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -167,42 +167,42 @@ Partial Public Class frmManifestEntry
                 t.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                 t.Rows(0).Cells(1).MarginRight = 5
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border1)
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border1)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                 ' Merging keeps the paragraphs of both cells. Removing the last one leaves a
                 ' single paragraph for the text. The same pattern repeats for each merged row.
                 t.Rows(1).MergeCells(0, 1)
                 t.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
-                t.Rows(1).Cells(0).Paragraphs(0).Append(Config).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
+                t.Rows(1).Cells(0).Paragraphs(0).Append(CustomerName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                 t.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                 t.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(1).Cells(0).Paragraphs(0).Bold()
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.six, 1, Color.Black))
 
                 ' Counter shown after the total: it follows index, then stays at the total for the
                 ' last and any extra labels. With 3 pieces and ExtraBarcode 1, the labels read
                 ' 3/1, 3/2, 3/3, 3/3.
                 If index < CInt(Package("PackagePeices").ToString) Then
-                    PackageCount = index
+                    PiecesNum = index
                 Else
-                    PackageCount = Package("PackagePeices").ToString
+                    PiecesNum = Package("PackagePeices").ToString
                 End If
 
                 t.Rows(2).MergeCells(0, 1)
                 t.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                t.Rows(2).Cells(0).Paragraphs(0).Append(RecivedFrom.Trim + Package("PackagePeices").ToString + "/" & PackageCount).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
+                t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim + Package("PackagePeices").ToString + "/" & PiecesNum).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                 t.Rows(2).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(2).Cells(0).Paragraphs(0).Bold()
                 t.Rows(2).Cells(0).Paragraphs(0).Append(" - " + Package("PackageInvoice").ToString.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                 ' The barcode image is added again for every label from the same file path.
@@ -213,37 +213,37 @@ Partial Public Class frmManifestEntry
                 t.Rows(3).MergeCells(0, 1)
                 t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(Picture).Alignment = Alignment.center
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                 t.Rows(4).MergeCells(0, 1)
                 t.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(4).Cells(0).Paragraphs(0).Append(barcodenumber).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(9).Alignment = Alignment.center
                 t.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                 t.Rows(5).MergeCells(0, 1)
                 t.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(5).Cells(0).Paragraphs(0).Append(Package("PackageNotes").ToString.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                 t.Rows(5).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
 
                 If RouteAppear Then
                     t.Rows(6).MergeCells(0, 1)
                     t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(6).Cells(0).Paragraphs(0).Append(CustomerRout).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
+                    t.Rows(6).Cells(0).Paragraphs(0).Append(RouteTxt).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(6).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
 
                     t.Rows(7).MergeCells(0, 1)
@@ -251,9 +251,9 @@ Partial Public Class frmManifestEntry
                     t.Rows(7).Cells(0).Paragraphs(0).Append(Package("Notes")).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(7).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(7).Cells(0).Paragraphs(0).Direction = Direction.RightToLeft
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                 End If
 
@@ -294,8 +294,8 @@ Partial Public Class frmManifestEntry
                     t2.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                     t2.Rows(0).Cells(0).MarginLeft = 5
                     t2.Rows(0).Cells(0).Width = 50
-                    t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                    t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                    t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                     t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     t2.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -303,9 +303,9 @@ Partial Public Class frmManifestEntry
                     t2.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     t2.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     t2.Rows(0).Cells(1).MarginRight = 5
-                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border1)
-                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border1)
+                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                     t2.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                     t2.Rows(1).MergeCells(0, 1)
@@ -314,16 +314,16 @@ Partial Public Class frmManifestEntry
                     t2.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                     t2.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t2.Rows(1).Cells(0).Paragraphs(0).Bold()
-                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border1)
+                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t2.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
                     t2.Rows(2).MergeCells(0, 1)
                     t2.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     Dim LiImage = document.AddImage(imagePath)
                     Dim Picture = LiImage.CreatePicture
@@ -332,25 +332,25 @@ Partial Public Class frmManifestEntry
                     t2.Rows(3).MergeCells(0, 1)
                     t2.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                     t2.Rows(3).Cells(0).Paragraphs(0).AppendPicture(Picture).Alignment = Alignment.center
-                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     t2.Rows(4).MergeCells(0, 1)
                     t2.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                     t2.Rows(4).Cells(0).Paragraphs(0).Append(barcodenumber).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t2.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t2.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     t2.Rows(5).MergeCells(0, 1)
-                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border1)
-                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border1)
-                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border1)
-                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border1)
+                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t2.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     If index2 = 0 Then
                         document.InsertSectionPageBreak()

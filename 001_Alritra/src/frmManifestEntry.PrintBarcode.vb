@@ -29,24 +29,24 @@ Partial Public Class frmManifestEntry
                 Directory.CreateDirectory("C:/Labels/")
             End If
             Dim LabelID As Integer = ID
-            Dim S As String = "طرد:"
+            Dim PiecesText As String = "طرد:"
 
-            Dim stt3 As String = web.GetManifestDetails_By_ID_ForPrint(UserName, Password, ID)
-            Dim o As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(stt3)
+            Dim detailsJson As String = web.GetManifestDetails_By_ID_ForPrint(UserName, Password, ID)
+            Dim details As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(detailsJson)
             ' All later lookups read from the nested ManifestDetails object, not the response
             ' root.
-            o = o.Item("ManifestDetails")
+            details = details.Item("ManifestDetails")
             Dim CustomerAddress As String = ""
             Dim CustomerName As String = ""
             ' Overwrites PackageInvoice in the parsed object with itself followed by InvoiceNo.
             ' For example, "A" and "120" give "A120", and row 2 prints this combined value.
-            o("PackageInvoice") = o("PackageInvoice").ToString & o("InvoiceNo").ToString
+            details("PackageInvoice") = details("PackageInvoice").ToString & details("InvoiceNo").ToString
             ' The address is looked up only when CustomerIDInClient is set and CustomerName is
             ' blank. Both sides of And are evaluated, so a missing CustomerName throws here even
             ' when the ID is empty.
-            If Not String.IsNullOrEmpty(o.Item("CustomerIDInClient")) And o.Item("CustomerName").ToString.Trim.Length = 0 Then
+            If Not String.IsNullOrEmpty(details.Item("CustomerIDInClient")) And details.Item("CustomerName").ToString.Trim.Length = 0 Then
                 Dim dtCust As New DAL2TableAdapters.CustomersTableAdapter
-                Dim dtc As DAL2.CustomersDataTable = dtCust.GetDataBy_ID(o.Item("CustomerIDInClient"))
+                Dim dtc As DAL2.CustomersDataTable = dtCust.GetDataBy_ID(details.Item("CustomerIDInClient"))
                 If dtc.Rows.Count > 0 Then
                     CustomerAddress = dtc(0).cAddress
                 End If
@@ -54,16 +54,16 @@ Partial Public Class frmManifestEntry
             ' CustomerNameInClient is used only when CustomerName is blank. The looked-up address
             ' is therefore appended only when CustomerName is blank and CustomerNameInClient is
             ' empty.
-            If o.Item("CustomerNameInClient").ToString.Length > 0 And o.Item("CustomerName").ToString.Trim.Length = 0 Then
-                CustomerName = o.Item("CustomerNameInClient")
+            If details.Item("CustomerNameInClient").ToString.Length > 0 And details.Item("CustomerName").ToString.Trim.Length = 0 Then
+                CustomerName = details.Item("CustomerNameInClient")
             Else
-                CustomerName = o.Item("CustomerName").ToString & IIf(CustomerAddress.Length > 0, " - " & CustomerAddress, "")
+                CustomerName = details.Item("CustomerName").ToString & IIf(CustomerAddress.Length > 0, " - " & CustomerAddress, "")
             End If
             ' Printed when there is no client customer ID or no route row for it.
             Dim RouteName As String = "R: غير متوفر"
-            If Not String.IsNullOrEmpty(o.Item("CustomerIDInClient")) Then
+            If Not String.IsNullOrEmpty(details.Item("CustomerIDInClient")) Then
                 Dim dtR As New DAL2TableAdapters.CustomerRoutesTableAdapter
-                Dim dtb As DAL2.CustomerRoutesDataTable = dtR.GetDataBy_CustomerIDinClient(o.Item("CustomerIDInClient"))
+                Dim dtb As DAL2.CustomerRoutesDataTable = dtR.GetDataBy_CustomerIDinClient(details.Item("CustomerIDInClient"))
                 If dtb.Rows.Count > 0 Then
                     RouteName = "R: " & dtb(0).RouteID.ToString & " " & dtb(0).Name
                 End If
@@ -72,9 +72,9 @@ Partial Public Class frmManifestEntry
             ' getBarcode takes a Long, so a non-numeric BarcodeNo throws here and nothing is
             ' printed. The image encodes the numeric value, while row 4 prints BarcodeNo as
             ' received.
-            Dim bar As String = getBarcode(o.Item("BarcodeNo").ToString)
+            Dim imagePath As String = getBarcode(details.Item("BarcodeNo").ToString)
             Dim BARCODENO, RandNo As String
-            BARCODENO = o.Item("BarcodeNo").ToString
+            BARCODENO = details.Item("BarcodeNo").ToString
             ' The random suffix lets reprints of one barcode go to separate files. The same path
             ' is built again for the print call, so both places must change together.
             RandNo = RandomNumber(9999999).ToString
@@ -82,10 +82,10 @@ Partial Public Class frmManifestEntry
             doc.PageLayout.Orientation = Xceed.Document.NET.Orientation.Portrait
             ' Setting 7 picks the layout. True gives the 180 x 155 page with an 8-row table that
             ' adds route and notes rows. False gives the 170.07 x 113.3 page with 6 rows. Every
-            ' later table size and row index depends on c1.
-            Dim c1 As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+            ' later table size and row index depends on RouteAppear.
+            Dim RouteAppear As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
 
-            If c1 Then
+            If RouteAppear Then
                 doc.MarginTop = 2.88
                 doc.MarginBottom = 0.0
                 doc.MarginLeft = 15.12
@@ -102,27 +102,27 @@ Partial Public Class frmManifestEntry
             End If
 
             Dim labelTable As Table
-            If c1 Then
+            If RouteAppear Then
                 labelTable = doc.InsertTable(8, 2)
             Else
                 labelTable = doc.InsertTable(6, 2)
             End If
             labelTable.AutoFit = AutoFit.ColumnWidth
 
-            Dim PackagePeiceID As Integer = 1
+            Dim PiecesNum As Integer = 1
             ' Transparent border used to hide cell edges. The only visible lines are the black
             ' borders set explicitly on each cell.
-            Dim BB As New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Transparent)
+            Dim border As New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Transparent)
             ' Each pass fills one table, giving PackagePeices + ExtraBarcode labels in total. A
             ' non-numeric PackagePeices throws before anything is saved.
-            For i As Integer = 1 To CInt(o.Item("PackagePeices").ToString) + ExtraBarcode
+            For i As Integer = 1 To CInt(details.Item("PackagePeices").ToString) + ExtraBarcode
                 labelTable.Rows(0).Cells(0).Paragraphs(0).Append("NRX").Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
                 labelTable.Rows(0).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 labelTable.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                 labelTable.Rows(0).Cells(0).MarginLeft = 5
                 labelTable.Rows(0).Cells(0).Width = 50
-                labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                 labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Black))
                 labelTable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.five, 1, System.Drawing.Color.Black))
 
@@ -130,9 +130,9 @@ Partial Public Class frmManifestEntry
                 labelTable.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                 labelTable.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                 labelTable.Rows(0).Cells(1).MarginRight = 5
-                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, BB)
-                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, BB)
+                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                 labelTable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.five, 1, System.Drawing.Color.Black))
 
                 ' Rows 1 onward span both columns. The merged cell keeps a leftover paragraph from
@@ -143,95 +143,95 @@ Partial Public Class frmManifestEntry
                 labelTable.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                 labelTable.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 labelTable.Rows(1).Cells(0).Paragraphs(0).Bold()
-                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 labelTable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Top, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.six, 1, System.Drawing.Color.Black))
 
 
                 ' Piece number for this label. It follows i until i reaches PackagePeices and then
                 ' stays there, so the extra labels repeat the last number. With 3 pieces and
                 ' ExtraBarcode 2, the labels read 3/1, 3/2, 3/3, 3/3, 3/3.
-                If Not i >= CInt(o.Item("PackagePeices").ToString) Then
-                    PackagePeiceID = i
+                If Not i >= CInt(details.Item("PackagePeices").ToString) Then
+                    PiecesNum = i
 
                 Else
-                    PackagePeiceID = CInt(o.Item("PackagePeices").ToString)
+                    PiecesNum = CInt(details.Item("PackagePeices").ToString)
                 End If
 
                 labelTable.Rows(2).MergeCells(0, 1)
                 labelTable.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                labelTable.Rows(2).Cells(0).Paragraphs(0).Append(S.Trim & o.Item("PackagePeices").ToString & "/" & PackagePeiceID).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(11).Alignment = Alignment.center
+                labelTable.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim & details.Item("PackagePeices").ToString & "/" & PiecesNum).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(11).Alignment = Alignment.center
                 labelTable.Rows(2).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 labelTable.Rows(2).Cells(0).Paragraphs(0).Bold()
 
-                labelTable.Rows(2).Cells(0).Paragraphs(0).Append(" - " & o.Item("PackageInvoice").ToString.Trim).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(11).Alignment = Alignment.center
-                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                labelTable.Rows(2).Cells(0).Paragraphs(0).Append(" - " & details.Item("PackageInvoice").ToString.Trim).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(11).Alignment = Alignment.center
+                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 labelTable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.five, 1, System.Drawing.Color.Black))
 
                 ' Every label adds the same barcode file again and creates its own picture sized
                 ' 110 x 15.
-                Dim i1 As Xceed.Document.NET.Image = doc.AddImage(bar)
-                Dim p1 As Xceed.Document.NET.Picture = i1.CreatePicture()
-                p1.Width = 110
-                p1.Height = 15
+                Dim img As Xceed.Document.NET.Image = doc.AddImage(imagePath)
+                Dim pic As Xceed.Document.NET.Picture = img.CreatePicture()
+                pic.Width = 110
+                pic.Height = 15
                 labelTable.Rows(3).MergeCells(0, 1)
                 labelTable.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                labelTable.Rows(3).Cells(0).Paragraphs(0).AppendPicture(p1).Alignment = Alignment.center
-                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                labelTable.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
+                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                labelTable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                 labelTable.Rows(4).MergeCells(0, 1)
                 labelTable.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                 labelTable.Rows(4).Cells(0).Paragraphs(0).Append(BARCODENO).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(9).Alignment = Alignment.center
                 labelTable.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                labelTable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                 labelTable.Rows(5).MergeCells(0, 1)
                 labelTable.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
-                labelTable.Rows(5).Cells(0).Paragraphs(0).Append(o.Item("PackageNotes").ToString.Trim).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
+                labelTable.Rows(5).Cells(0).Paragraphs(0).Append(details.Item("PackageNotes").ToString.Trim).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
                 labelTable.Rows(5).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 labelTable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Black))
 
 
-                If c1 Then
+                If RouteAppear Then
                     labelTable.Rows(6).MergeCells(0, 1)
                     labelTable.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
                     labelTable.Rows(6).Cells(0).Paragraphs(0).Append(RouteName).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
                     labelTable.Rows(6).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     labelTable.Rows(6).Cells(0).SetBorder(TableCellBorderType.Top, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Black))
 
                     labelTable.Rows(7).MergeCells(0, 1)
                     labelTable.Rows(7).Cells(0).Paragraphs.Last.Remove(False)
-                    labelTable.Rows(7).Cells(0).Paragraphs(0).Append(o("Notes")).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
+                    labelTable.Rows(7).Cells(0).Paragraphs(0).Append(details("Notes")).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
                     labelTable.Rows(7).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     labelTable.Rows(7).Cells(0).Paragraphs(0).Direction = Direction.RightToLeft
-                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     labelTable.Rows(7).Cells(0).SetBorder(TableCellBorderType.Top, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Black))
 
                 End If
 
                 ' A page break and a fresh table are added only between labels, so the last label
                 ' is not followed by an empty page.
-                If i < CInt(o.Item("PackagePeices").ToString) + ExtraBarcode Then
+                If i < CInt(details.Item("PackagePeices").ToString) + ExtraBarcode Then
                     doc.InsertParagraph().InsertPageBreakBeforeSelf()
                     doc.Paragraphs.Last.Remove(False)
-                    If c1 Then
+                    If RouteAppear Then
                         labelTable = doc.InsertTable(8, 2)
                     Else
                         labelTable = doc.InsertTable(6, 2)
@@ -244,13 +244,13 @@ Partial Public Class frmManifestEntry
             ' IsControlled must be a "True" or "False" string. A missing or different value
             ' throws, and the outer handler reports it, so the document is neither saved nor
             ' printed.
-            If Boolean.Parse(CStr(o.Item("IsControlled"))) Then
+            If Boolean.Parse(CStr(details.Item("IsControlled"))) Then
                 ' Controlled-medicine labels go into a new section after the piece labels.
                 doc.InsertSectionPageBreak(False)
                 ' Exactly two controlled-medicine labels are added, whatever the piece count.
                 For j1 As Integer = 0 To 1
                     Dim Controlledtable As Table
-                    If c1 Then
+                    If RouteAppear Then
                         Controlledtable = doc.InsertTable(8, 2)
                     Else
                         Controlledtable = doc.InsertTable(6, 2)
@@ -261,17 +261,17 @@ Partial Public Class frmManifestEntry
                     Controlledtable.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                     Controlledtable.Rows(0).Cells(0).MarginLeft = 5
                     Controlledtable.Rows(0).Cells(0).Width = 50
-                    Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                    Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                     Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.one, 1, System.Drawing.Color.Black))
                     Controlledtable.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.five, 1, System.Drawing.Color.Black))
                     Controlledtable.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.left
                     Controlledtable.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     Controlledtable.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     Controlledtable.Rows(0).Cells(1).MarginRight = 5
-                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, BB)
-                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, BB)
+                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                     Controlledtable.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Border(Xceed.Document.NET.BorderStyle.Tcbs_single, BorderSize.five, 1, System.Drawing.Color.Black))
 
                     Controlledtable.Rows(1).MergeCells(0, 1)
@@ -280,46 +280,46 @@ Partial Public Class frmManifestEntry
                     Controlledtable.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                     Controlledtable.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     Controlledtable.Rows(1).Cells(0).Paragraphs(0).Bold()
-                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, BB)
+                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    Controlledtable.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
                     ' Row 2 stays empty on controlled labels; it carries no piece count or
                     ' invoice.
                     Controlledtable.Rows(2).MergeCells(0, 1)
                     Controlledtable.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    Controlledtable.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
-                    Dim i1 As Xceed.Document.NET.Image = doc.AddImage(bar)
-                    Dim p1 As Xceed.Document.NET.Picture = i1.CreatePicture()
-                    p1.Width = 110
-                    p1.Height = 15
+                    Dim img As Xceed.Document.NET.Image = doc.AddImage(imagePath)
+                    Dim pic As Xceed.Document.NET.Picture = img.CreatePicture()
+                    pic.Width = 110
+                    pic.Height = 15
                     Controlledtable.Rows(3).MergeCells(0, 1)
                     Controlledtable.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                    Controlledtable.Rows(3).Cells(0).Paragraphs(0).AppendPicture(p1).Alignment = Alignment.center
-                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    Controlledtable.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
+                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    Controlledtable.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     Controlledtable.Rows(4).MergeCells(0, 1)
                     Controlledtable.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                     Controlledtable.Rows(4).Cells(0).Paragraphs(0).Append(BARCODENO).Color((System.Drawing.ColorTranslator.FromHtml("#000"))).Font("Arial").FontSize(10).Alignment = Alignment.center
                     Controlledtable.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    Controlledtable.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     ' In the 8-row layout, rows 6 and 7 are left empty on controlled labels.
                     Controlledtable.Rows(5).MergeCells(0, 1)
-                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, BB)
-                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, BB)
-                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, BB)
-                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, BB)
+                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    Controlledtable.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border)
                     ' A section break goes between the two controlled labels.
                     If j1 = 0 Then doc.InsertSectionPageBreak(False)
                 Next

@@ -31,11 +31,11 @@ Partial Public Class frmManifestEntry
         End Try
 
         Try
-            Dim PAKAT As String = "طرد:"
+            Dim PiecesText As String = "طرد:"
             Dim ManifestNo As String = ""
             Dim CustomerName As String = ""
             Dim InvoiceNo As String = ""
-            Dim Amount As String = ""
+            Dim PaymentText As String = ""
             Dim obj As Object = Nothing
             ' If several items share the barcode, the last match wins. If none match, obj stays
             ' Nothing and the first member access below throws. That error is reported by the
@@ -48,19 +48,19 @@ Partial Public Class frmManifestEntry
             ' These flags, and IsControlled and IsRefund below, must parse as True or False. Any
             ' other text throws and aborts the whole print.
             If Boolean.Parse(obj.IsCheque) Then
-                If Amount.Trim.Length = 0 Then
+                If PaymentText.Trim.Length = 0 Then
                     ' The "#.###" format drops trailing zeros and rounds to three decimals. For
                     ' example, 12.5 prints as 12.5, 1234.5678 as 1234.568, and 0 as an empty
                     ' number.
-                    Amount = "شيك:" + (Double.Parse(obj.ChequeAmount)).ToString("#.###") + " - " + obj.ChequeDate.ToString
+                    PaymentText = "شيك:" + (Double.Parse(obj.ChequeAmount)).ToString("#.###") + " - " + obj.ChequeDate.ToString
                 Else
-                    Amount += ",شيك:" + (Double.Parse(obj.ChequeAmount)).ToString("#.###") + " - " + obj.ChequeDate.ToString
+                    PaymentText += ",شيك:" + (Double.Parse(obj.ChequeAmount)).ToString("#.###") + " - " + obj.ChequeDate.ToString
                 End If
             ElseIf Boolean.Parse(obj.IsCash) Then
-                If Amount.Trim.Length = 0 Then
-                    Amount = "كاش:" + (Double.Parse(obj.CashAmount)).ToString("#.###")
+                If PaymentText.Trim.Length = 0 Then
+                    PaymentText = "كاش:" + (Double.Parse(obj.CashAmount)).ToString("#.###")
                 Else
-                    Amount += ",كاش:" + (Double.Parse(obj.CashAmount)).ToString("#.###")
+                    PaymentText += ",كاش:" + (Double.Parse(obj.CashAmount)).ToString("#.###")
                 End If
             End If
             CustomerName = obj.CustomerName
@@ -68,11 +68,11 @@ Partial Public Class frmManifestEntry
 
             ' The route is looked up for every label, but it is printed only in the 8-row layout.
             ' Any lookup failure keeps this placeholder instead of stopping the print.
-            Dim RouteT As String = "R: غير متوفر"
+            Dim RouteTxt As String = "R: غير متوفر"
             Try
                 Dim customerRoute = New DAL2TableAdapters.CustomerRoutesTableAdapter().GetDataBy_CustomerIDinClient(obj.CustomerIDInClient)
                 If customerRoute.Rows.Count > 0 Then
-                    RouteT = "R: " & customerRoute(0).RouteID.ToString() & " " & customerRoute(0).Name
+                    RouteTxt = "R: " & customerRoute(0).RouteID.ToString() & " " & customerRoute(0).Name
                 End If
 
             Catch ex As Exception
@@ -82,7 +82,7 @@ Partial Public Class frmManifestEntry
 
             ' The barcode image is generated once and reused. AddImage is still called on every
             ' label, so each page embeds its own copy of the picture.
-            Dim BarcodeImagePath1 = getBarcode(obj.Barcode.ToString())
+            Dim imagePath = getBarcode(obj.Barcode.ToString())
             Dim BarCodeNo As String = obj.Barcode.ToString()
             Dim RandomNo As String = RandomNumber(9999999).ToString()
             ' The random suffix gives reprints of the same barcode a new file name instead of
@@ -95,11 +95,11 @@ Partial Public Class frmManifestEntry
             ' The value of settings row 7 picks the taller 8-row layout, which adds the route and
             ' notes rows. It must convert to a Boolean, such as "True" or a number. If the row is
             ' absent, the fallback 0 gives the 6-row layout.
-            Dim isDRATERIA As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
+            Dim RouteAppear As Boolean = If(New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7).Rows.Count > 0, New DAL2TableAdapters.SettingsTableAdapter().GetDataBy_ID(7)(0).sValue, 0)
 
             ' Each page size and margin set belongs to one layout's row count. Changing the rows
             ' without adjusting the page can make one label spill onto two pages.
-            If isDRATERIA Then
+            If RouteAppear Then
                 DocumentX.MarginTop = 2.88
                 DocumentX.MarginBottom = 0
                 DocumentX.MarginLeft = 15.12
@@ -116,17 +116,17 @@ Partial Public Class frmManifestEntry
             End If
 
             Dim t As Table
-            If isDRATERIA Then
+            If RouteAppear Then
                 t = DocumentX.InsertTable(8, 2)
             Else
                 t = DocumentX.InsertTable(6, 2)
             End If
             t.AutoFit = Xceed.Document.NET.AutoFit.ColumnWidth
-            Dim StartIndex As Integer = 1
+            Dim PiecesNum As Integer = 1
 
             ' This is shared by every cell that uses a thin, transparent border. The visible black
             ' dividers are created separately with their own sizes.
-            Dim borderBlack = New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
+            Dim border = New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
 
             ' One label page per piece plus ExtraBarcode further copies. The table filled here is
             ' either the one created before the loop or the fresh one created at the end of the
@@ -141,9 +141,9 @@ Partial Public Class frmManifestEntry
                 t.Rows(0).Cells(0).MarginLeft = 5
                 t.Rows(0).Cells(0).Width = 50
 
-                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
-                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                 t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                 t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -151,9 +151,9 @@ Partial Public Class frmManifestEntry
                 t.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                 t.Rows(0).Cells(1).MarginRight = 5
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, borderBlack)
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, borderBlack)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                 ' Merging spans the row across both columns, which leaves an extra paragraph in
@@ -166,34 +166,34 @@ Partial Public Class frmManifestEntry
                 t.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(1).Cells(0).Paragraphs(0).Bold()
 
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.six, 1, Color.Black))
 
                 ' Pieces is the count printed before the slash, and this index is capped at it, so
                 ' extra labels repeat the last number. With Pieces = 3 and ExtraBarcode = 2 the
                 ' five labels read 3/1, 3/2, 3/3, 3/3, 3/3.
                 If piece >= CInt(obj.Pieces.ToString()) Then
-                    StartIndex = CInt(obj.Pieces.ToString())
+                    PiecesNum = CInt(obj.Pieces.ToString())
                 Else
-                    StartIndex = piece
+                    PiecesNum = piece
                 End If
 
                 t.Rows(2).MergeCells(0, 1)
                 t.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
                 ' The piece text is followed by the invoice number in the same cell, so both share
                 ' one line.
-                t.Rows(2).Cells(0).Paragraphs(0).Append(PAKAT.Trim + obj.Pieces.ToString() + "/" & StartIndex).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
+                t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim + obj.Pieces.ToString() + "/" & PiecesNum).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                 t.Rows(2).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                 t.Rows(2).Cells(0).Paragraphs(0).Bold()
                 t.Rows(2).Cells(0).Paragraphs(0).Append(" - " + InvoiceNo.ToString.Trim()).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
-                Dim imagex = DocumentX.AddImage(BarcodeImagePath1)
-                Dim pic = imagex.CreatePicture()
+                Dim img = DocumentX.AddImage(imagePath)
+                Dim pic = img.CreatePicture()
                 ' These fixed sizes fit the barcode into the page width of both layouts. A larger
                 ' picture can push the label onto a second page.
                 pic.Width = 110
@@ -201,39 +201,39 @@ Partial Public Class frmManifestEntry
                 t.Rows(3).MergeCells(0, 1)
                 t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
                 t.Rows(4).MergeCells(0, 1)
                 t.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(4).Cells(0).Paragraphs(0).Append(BarCodeNo).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(9).Alignment = Alignment.center
 
                 t.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                 t.Rows(5).MergeCells(0, 1)
                 t.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
-                t.Rows(5).Cells(0).Paragraphs(0).Append(Amount.Trim()).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
+                t.Rows(5).Cells(0).Paragraphs(0).Append(PaymentText.Trim()).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                 t.Rows(5).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
                 t.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
 
                 ' Rows 6 and 7 exist only in the 8-row table. They must stay inside this check, or
                 ' the 6-row layout throws on access.
-                If isDRATERIA Then
+                If RouteAppear Then
                     t.Rows(6).MergeCells(0, 1)
                     t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(6).Cells(0).Paragraphs(0).Append(RouteT).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
+                    t.Rows(6).Cells(0).Paragraphs(0).Append(RouteTxt).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(6).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(6).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
 
                     t.Rows(7).MergeCells(0, 1)
@@ -243,15 +243,15 @@ Partial Public Class frmManifestEntry
                     ' Notes are set right-to-left on the paragraph itself, not on the cell as the
                     ' other rows are.
                     t.Rows(7).Cells(0).Paragraphs(0).Direction = Direction.RightToLeft
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(7).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                 End If
 
                 ' A new page and table are added only between labels, never after the last one.
                 ' This keeps the document from ending on an empty page. The row count here must
-                ' match the isDRATERIA check at the top so that rows 6 and 7 exist when they are
+                ' match the RouteAppear check at the top so that rows 6 and 7 exist when they are
                 ' filled.
                 If piece < CInt(obj.Pieces.ToString()) + ExtraBarcode Then
                     ' Inserting a paragraph with a page break before it, then removing that
@@ -259,7 +259,7 @@ Partial Public Class frmManifestEntry
                     ' new page with no empty line above it.
                     DocumentX.InsertParagraph().InsertPageBreakBeforeSelf()
                     DocumentX.Paragraphs.Last.Remove(False)
-                    If isDRATERIA Then
+                    If RouteAppear Then
                         t = DocumentX.InsertTable(8, 2)
                     Else
                         t = DocumentX.InsertTable(6, 2)
@@ -278,7 +278,7 @@ Partial Public Class frmManifestEntry
                 ' between labels, not after the last one, so no empty section follows.
                 For piece = 1 To CInt(obj.Pieces.ToString())
                     Dim tControl As Table
-                    If isDRATERIA Then
+                    If RouteAppear Then
                         tControl = DocumentX.InsertTable(8, 2)
                     Else
                         tControl = DocumentX.InsertTable(6, 2)
@@ -291,9 +291,9 @@ Partial Public Class frmManifestEntry
                     tControl.Rows(0).Cells(0).MarginLeft = 5
                     tControl.Rows(0).Cells(0).Width = 50
 
-                    tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
-                    tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                     tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     tControl.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -301,9 +301,9 @@ Partial Public Class frmManifestEntry
                     tControl.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     tControl.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     tControl.Rows(0).Cells(1).MarginRight = 5
-                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, borderBlack)
-                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, borderBlack)
+                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                     tControl.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                     tControl.Rows(1).MergeCells(0, 1)
@@ -313,50 +313,50 @@ Partial Public Class frmManifestEntry
                     tControl.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     tControl.Rows(1).Cells(0).Paragraphs(0).Bold()
 
-                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    tControl.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
                     tControl.Rows(2).MergeCells(0, 1)
                     tControl.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
-                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    tControl.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
-                    Dim imagex = DocumentX.AddImage(BarcodeImagePath1)
-                    Dim pic = imagex.CreatePicture()
+                    Dim img = DocumentX.AddImage(imagePath)
+                    Dim pic = img.CreatePicture()
                     pic.Width = 110
                     pic.Height = 15
                     tControl.Rows(3).MergeCells(0, 1)
                     tControl.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                     tControl.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
-                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    tControl.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     tControl.Rows(4).MergeCells(0, 1)
                     tControl.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
                     tControl.Rows(4).Cells(0).Paragraphs(0).Append(BarCodeNo).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
 
                     tControl.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    tControl.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     tControl.Rows(5).MergeCells(0, 1)
-                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     If piece <> CInt(obj.Pieces.ToString()) Then DocumentX.InsertSectionPageBreak(False)
                 Next
             End If
 
-            ' Return labels always use a 5-row table, whichever layout isDRATERIA selects. They
+            ' Return labels always use a 5-row table, whichever layout RouteAppear selects. They
             ' follow on a new page and, like the normal labels, include the ExtraBarcode copies.
             If Boolean.Parse(obj.IsRefund) Then
                 DocumentX.InsertParagraph().InsertPageBreakBeforeSelf()
@@ -371,9 +371,9 @@ Partial Public Class frmManifestEntry
                     t.Rows(0).Cells(0).MarginLeft = 5
                     t.Rows(0).Cells(0).Width = 50
 
-                    t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Left, border)
 
-                    t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Top, border)
                     t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     t.Rows(0).Cells(0).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
@@ -381,9 +381,9 @@ Partial Public Class frmManifestEntry
                     t.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     t.Rows(0).Cells(1).MarginRight = 5
-                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, borderBlack)
-                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, borderBlack)
+                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Top, border)
+                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(0).Cells(1).SetBorder(TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                     t.Rows(1).MergeCells(0, 1)
@@ -393,38 +393,38 @@ Partial Public Class frmManifestEntry
                     t.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(1).Cells(0).Paragraphs(0).Bold()
 
-                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
+                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t.Rows(1).Cells(0).SetBorder(TableCellBorderType.Top, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.six, 1, Color.Black))
 
-                    Dim imagex = DocumentX.AddImage(BarcodeImagePath1)
-                    Dim pic = imagex.CreatePicture()
+                    Dim img = DocumentX.AddImage(imagePath)
+                    Dim pic = img.CreatePicture()
                     pic.Width = 110
                     pic.Height = 15
                     t.Rows(2).MergeCells(0, 1)
                     t.Rows(2).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(2).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
-                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     t.Rows(3).MergeCells(0, 1)
                     t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(3).Cells(0).Paragraphs(0).Append(BarCodeNo).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
 
                     t.Rows(3).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
-                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     t.Rows(4).MergeCells(0, 1)
-                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, borderBlack)
-                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, borderBlack)
-                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, borderBlack)
-                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, borderBlack)
+                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Right, border)
+                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
+                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Left, border)
+                    t.Rows(4).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
                     t.Rows(4).Cells(0).Paragraphs(0).Append(CustomerName).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(12).Alignment = Alignment.center
 

@@ -278,12 +278,12 @@ Partial Public Class frmManifestEntry
 
         End Try
         Try
-            Dim payment = New DAL2TableAdapters.PrinterSettingsTableAdapter
-            Dim paymentData = payment.GetData
+            Dim ta = New DAL2TableAdapters.PrinterSettingsTableAdapter
+            Dim dtPrinter = ta.GetData
 
             ' The printer name is read from the second row (index 1) of PrinterSettings. A missing
             ' row or a failing SetDefaultPrinter stops the print with a message.
-            SetDefaultPrinter(paymentData(1).pValue)
+            SetDefaultPrinter(dtPrinter(1).pValue)
         Catch ex As Exception
             MessageBox.Show("تأكد من اعدادات الطابعة و اختيار طابعة متصلة بالجهاز")
             Exit Sub
