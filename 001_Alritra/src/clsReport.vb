@@ -184,8 +184,7 @@ Public Class clsReport
             ' The font is loaded from Font/TAHOMA.TTF beside the exe each time a page ends.
             ' Identity-H with embedding lets any Unicode glyph in the font render.
             Dim bf As BaseFont = BaseFont.CreateFont(fontpath + "/Font/TAHOMA.TTF", BaseFont.IDENTITY_H, True)
-            Dim fntp As Font = New Font(bf, 13, 0, iTextSharp.text.BaseColor.BLACK)
-            Dim top As Single = document.TopMargin
+            Dim fntp As Font = New Font(bf, 13, Font.NORMAL, iTextSharp.text.BaseColor.BLACK)
             Dim rect As iTextSharp.text.Rectangle = document.PageSize
             Dim headerTable As PdfPTable = New PdfPTable(5)
             ' WriteSelectedRows needs TotalWidth to be set. Drawn from x = 0, the table stops 10pt

@@ -165,7 +165,7 @@ Partial Public Class frmEntry
 
                     ' On the first pass this fills the table inserted before the loop. Later
                     ' passes fill the table inserted at the end of the previous pass.
-                    t.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                    t.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(0).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                     t.Rows(0).Cells(0).MarginLeft = 5
@@ -175,7 +175,7 @@ Partial Public Class frmEntry
                     t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                     t.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
-                    t.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 0
+                    t.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.left
                     t.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                     t.Rows(0).Cells(1).MarginRight = 5
@@ -188,7 +188,7 @@ Partial Public Class frmEntry
                     ' paragraph, which Paragraphs(0) then fills.
                     t.Rows(1).MergeCells(0, 1)
                     t.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(1).Cells(0).Paragraphs(0).Append(CustName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                    t.Rows(1).Cells(0).Paragraphs(0).Append(CustName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                     t.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(1).Cells(0).Paragraphs(0).Bold()
@@ -211,11 +211,11 @@ Partial Public Class frmEntry
 
 
                     'INvoice No
-                    t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim & row.Pieces.ToString & "/" & PiecesNum).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
+                    t.Rows(2).Cells(0).Paragraphs(0).Append(PiecesText.Trim & row.Pieces.ToString & "/" & PiecesNum).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                     t.Rows(2).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(2).Cells(0).Paragraphs(0).Bold()
 
-                    t.Rows(2).Cells(0).Paragraphs(0).Append(" - " & Invoice.ToString.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
+                    t.Rows(2).Cells(0).Paragraphs(0).Append(" - " & Invoice.ToString.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
 
 
 
@@ -232,7 +232,7 @@ Partial Public Class frmEntry
                     BarcodePicture.Height = 15
                     t.Rows(3).MergeCells(0, 1)
                     t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
+                    t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = Alignment.center
                     t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                     t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
                     t.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
@@ -240,7 +240,7 @@ Partial Public Class frmEntry
 
                     t.Rows(4).MergeCells(0, 1)
                     t.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(9).Alignment = 1
+                    t.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(9).Alignment = Alignment.center
                     t.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                     t.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
@@ -249,7 +249,7 @@ Partial Public Class frmEntry
 
                     t.Rows(5).MergeCells(0, 1)
                     t.Rows(5).Cells(0).Paragraphs.Last.Remove(False)
-                    t.Rows(5).Cells(0).Paragraphs(0).Append(PaymentText.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                    t.Rows(5).Cells(0).Paragraphs(0).Append(PaymentText.Trim).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                     t.Rows(5).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                     t.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
@@ -258,7 +258,7 @@ Partial Public Class frmEntry
                     If RouteAppear Then
                         t.Rows(6).MergeCells(0, 1)
                         t.Rows(6).Cells(0).Paragraphs.Last.Remove(False)
-                        t.Rows(6).Cells(0).Paragraphs(0).Append(RouteTxt).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                        t.Rows(6).Cells(0).Paragraphs(0).Append(RouteTxt).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                         t.Rows(6).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                         t.Rows(6).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
@@ -268,7 +268,7 @@ Partial Public Class frmEntry
 
                         t.Rows(7).MergeCells(0, 1)
                         t.Rows(7).Cells(0).Paragraphs.Last.Remove(False)
-                        t.Rows(7).Cells(0).Paragraphs(0).Append(row.Notes).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                        t.Rows(7).Cells(0).Paragraphs(0).Append(row.Notes).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                         t.Rows(7).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         t.Rows(7).Cells(0).Paragraphs(0).Direction = Direction.RightToLeft
                         t.Rows(7).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
@@ -314,7 +314,7 @@ Partial Public Class frmEntry
 
 
                         T4.AutoFit = AutoFit.ColumnWidth
-                        T4.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
+                        T4.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).MarginLeft = 5
@@ -324,7 +324,7 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
-                        T4.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 0
+                        T4.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.left
                         T4.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                         T4.Rows(0).Cells(1).MarginRight = 5
@@ -335,7 +335,7 @@ Partial Public Class frmEntry
 
                         T4.Rows(1).MergeCells(0, 1)
                         T4.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(1).Cells(0).Paragraphs(0).Append("ادوية مرصدة").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = 1
+                        T4.Rows(1).Cells(0).Paragraphs(0).Append("ادوية مرصدة").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = Alignment.center
                         T4.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                         T4.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(1).Cells(0).Paragraphs(0).Bold()
@@ -357,7 +357,7 @@ Partial Public Class frmEntry
                         BarcodePicture.Height = 15
                         T4.Rows(3).MergeCells(0, 1)
                         T4.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
+                        T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = Alignment.center
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
@@ -365,7 +365,7 @@ Partial Public Class frmEntry
 
                         T4.Rows(4).MergeCells(0, 1)
                         T4.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                        T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                         T4.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                         T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
@@ -405,7 +405,7 @@ Partial Public Class frmEntry
 
                         T4.AutoFit = AutoFit.ColumnWidth
 
-                        T4.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = 1
+                        T4.Rows(0).Cells(0).Paragraphs(0).Append("HLT").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
                         T4.Rows(0).Cells(0).MarginLeft = 5
@@ -415,7 +415,7 @@ Partial Public Class frmEntry
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Black))
                         T4.Rows(0).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
-                        T4.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 0
+                        T4.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.left
                         T4.Rows(0).Cells(1).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(0).Cells(1).SetDirection(Direction.RightToLeft)
                         T4.Rows(0).Cells(1).MarginRight = 5
@@ -427,7 +427,7 @@ Partial Public Class frmEntry
 
                         T4.Rows(1).MergeCells(0, 1)
                         T4.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(1).Cells(0).Paragraphs(0).Append("مرتجع").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = 1
+                        T4.Rows(1).Cells(0).Paragraphs(0).Append("مرتجع").Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = Alignment.center
                         T4.Rows(1).Cells(0).SetDirection(Direction.RightToLeft)
                         T4.Rows(1).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(1).Cells(0).Paragraphs(0).Bold()
@@ -449,7 +449,7 @@ Partial Public Class frmEntry
                         BarcodePicture.Height = 15
                         T4.Rows(3).MergeCells(0, 1)
                         T4.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = 1
+                        T4.Rows(3).Cells(0).Paragraphs(0).AppendPicture(BarcodePicture).Alignment = Alignment.center
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
                         T4.Rows(3).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
@@ -457,7 +457,7 @@ Partial Public Class frmEntry
 
                         T4.Rows(4).MergeCells(0, 1)
                         T4.Rows(4).Cells(0).Paragraphs.Last.Remove(False)
-                        T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = 1
+                        T4.Rows(4).Cells(0).Paragraphs(0).Append(bcodeNUM).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Alignment.center
                         T4.Rows(4).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                         T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
                         T4.Rows(4).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Bottom, border)
@@ -472,7 +472,7 @@ Partial Public Class frmEntry
                         T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Left, border)
                         T4.Rows(5).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
 
-                        T4.Rows(5).Cells(0).Paragraphs(0).Append(row.CustomerName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = 1
+                        T4.Rows(5).Cells(0).Paragraphs(0).Append(row.CustomerName).Color(ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = Alignment.center
                         ' The same rule as for piece labels applies here: a break goes only
                         ' between refund labels, not after the last one.
                         If z < row.Pieces + ExtraBarcode Then

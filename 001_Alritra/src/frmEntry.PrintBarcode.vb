@@ -160,7 +160,7 @@ Partial Public Class frmEntry
                     t.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.Left
 
                     t.Rows(0).Cells(1).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
-                    CType(t.Rows(0).Cells(1), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                    t.Rows(0).Cells(1).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
                     t.Rows(0).Cells(1).MarginRight = 5
                     t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                     t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
@@ -173,7 +173,7 @@ Partial Public Class frmEntry
                     t.Rows(1).MergeCells(0, 1)
                     t.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
                     t.Rows(1).Cells(0).Paragraphs(0).Append("مرتجع").Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = Xceed.Document.NET.Alignment.center
-                    CType(t.Rows(1).Cells(0), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                    t.Rows(1).Cells(0).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
 
                     t.Rows(1).Cells(0).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
                     t.Rows(1).Cells(0).Paragraphs(0).Bold(True)
@@ -278,7 +278,7 @@ Partial Public Class frmEntry
 
                 t.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.Left
                 t.Rows(0).Cells(1).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
-                CType(t.Rows(0).Cells(1), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                t.Rows(0).Cells(1).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
                 t.Rows(0).Cells(1).MarginRight = 5
                 t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                 t.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
@@ -288,7 +288,7 @@ Partial Public Class frmEntry
                 t.Rows(1).MergeCells(0, 1)
                 t.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
                 t.Rows(1).Cells(0).Paragraphs(0).Append(customerName).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Xceed.Document.NET.Alignment.center
-                CType(t.Rows(1).Cells(0), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                t.Rows(1).Cells(0).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
                 t.Rows(1).Cells(0).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
                 t.Rows(1).Cells(0).Paragraphs(0).Bold(True)
                 t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
@@ -297,7 +297,7 @@ Partial Public Class frmEntry
                 t.Rows(1).Cells(0).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, New Xceed.Document.NET.Border(Xceed.Document.NET.BorderStyle.Tcbs_single, Xceed.Document.NET.BorderSize.twelve, 1, System.Drawing.Color.Black))
                 ' The counter after "/" follows the label number up to Pieces, then stays at
                 ' Pieces. With 3 pieces and 4 labels, the counters read 3/1, 3/2, 3/3, 3/3.
-                If i < CInt(newInv.Pieces.ToString) Then
+                If i < newInv.Pieces Then
                     PiecesNum = i
                 Else
                     PiecesNum = newInv.Pieces
@@ -404,7 +404,7 @@ Partial Public Class frmEntry
 
                     t2.Rows(0).Cells(1).Paragraphs(0).Append(txtClientName.Text).Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(10).Alignment = Xceed.Document.NET.Alignment.Left
                     t2.Rows(0).Cells(1).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
-                    CType(t2.Rows(0).Cells(1), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                    t2.Rows(0).Cells(1).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
                     t2.Rows(0).Cells(1).MarginRight = 5
                     t2.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Top, border)
                     t2.Rows(0).Cells(1).SetBorder(Xceed.Document.NET.TableCellBorderType.Right, border)
@@ -414,7 +414,7 @@ Partial Public Class frmEntry
                     t2.Rows(1).MergeCells(0, 1)
                     t2.Rows(1).Cells(0).Paragraphs.Last.Remove(False)
                     t2.Rows(1).Cells(0).Paragraphs(0).Append("ادوية مرصدة").Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(18).Alignment = Xceed.Document.NET.Alignment.center
-                    CType(t2.Rows(1).Cells(0), Xceed.Document.NET.Container).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
+                    t2.Rows(1).Cells(0).SetDirection(Xceed.Document.NET.Direction.RightToLeft)
 
                     t2.Rows(1).Cells(0).VerticalAlignment = Xceed.Document.NET.VerticalAlignment.Bottom
                     t2.Rows(1).Cells(0).Paragraphs(0).Bold(True)

@@ -136,8 +136,7 @@ Partial Public Class frmEntry
             ' This draws Code 128 from the number's decimal text, with 35 passed as the size
             ' argument.
             Dim barcodeImage As Image = BarcodeDrawFactory.GetSymbology(BarcodeSymbology.Code128).Draw(CStr(barcode), 35)
-            Dim imageFormat As System.Drawing.Imaging.ImageFormat = System.Drawing.Imaging.ImageFormat.Jpeg
-            barcodeImage.Save(strPath, imageFormat)
+            barcodeImage.Save(strPath, System.Drawing.Imaging.ImageFormat.Jpeg)
 
             ' The image is disposed once saved, and only the path is returned.
             barcodeImage.Dispose()

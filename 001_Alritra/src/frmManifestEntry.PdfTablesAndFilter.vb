@@ -23,28 +23,28 @@ Partial Public Class frmManifestEntry
         pdfTable.SpacingAfter = 3.0F
         Dim cell As PdfPCell
         cell = New PdfPCell(New Phrase(10, "التوقيع", FFont))
-        cell.VerticalAlignment = 1
-        cell.HorizontalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         ' iTextSharp shapes and joins Arabic letters only inside an RTL run, so every Arabic cell
         ' keeps this setting.
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "اسم المستلم ", FFont))
-        cell.VerticalAlignment = 1
-        cell.HorizontalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "h", FFont2))
-        cell.VerticalAlignment = 1
-        cell.HorizontalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 25
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "h", FFont2))
-        cell.VerticalAlignment = 1
-        cell.HorizontalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 25
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
@@ -67,51 +67,51 @@ Partial Public Class frmManifestEntry
         pdfTable.SpacingAfter = 3.0F
         Dim cell As PdfPCell
         cell = New PdfPCell(New Phrase(10, "#", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "رقم الباركود", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "اسم الزبون", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "عدد الطرود", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "رقم الفاتورة", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "قيمة الفاتورة", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "نقدي/كاش", FFont))
-        cell.VerticalAlignment = 1
+        cell.VerticalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         pdfTable.AddCell(cell)
@@ -151,41 +151,41 @@ Partial Public Class frmManifestEntry
             Dim InvoiceAmount As Double = jsonObject("InvoiceAmount")
             Dim CashAmount As Double = jsonObject("CashAmount")
             cell = New PdfPCell(New Phrase(10, counter.ToString(), FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             cell = New PdfPCell(New Phrase(10, BarcodeNo, FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             cell = New PdfPCell(New Phrase(10, CustomerName, FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
             pdfTable.AddCell(cell)
             cell = New PdfPCell(New Phrase(10, PackagePeices, FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             cell = New PdfPCell(New Phrase(10, InvoiceNo, FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             ' "#.###" prints up to three decimals and no forced digits: 12.5 gives "12.5", 0.25
             ' gives ".25", and 0 gives an empty cell.
             cell = New PdfPCell(New Phrase(10, InvoiceAmount.ToString("#.###"), FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             cell = New PdfPCell(New Phrase(10, CashAmount.ToString("#.###"), FFont))
-            cell.VerticalAlignment = 1
-            cell.HorizontalAlignment = 1
+            cell.VerticalAlignment = Element.ALIGN_CENTER
+            cell.HorizontalAlignment = Element.ALIGN_CENTER
             cell.Padding = 5
             pdfTable.AddCell(cell)
             counter = counter + 1
@@ -208,13 +208,13 @@ Partial Public Class frmManifestEntry
         pdfTable.SpacingAfter = 3.0F
         Dim cell As PdfPCell
         cell = New PdfPCell(New Phrase(10, "Manifest Date: " & txtManifestDate.Text, FFont))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
         cell.Padding = 5
         pdfTable.AddCell(cell)
 
         cell = New PdfPCell(New Phrase(10, "Client Name: " & txtClientName.Text, FFont))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         ' Direction follows the text, so Latin client names are not laid out right to left.
         If clsReport.HasArabicCharacters(txtClientName.Text) Then
             cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
@@ -225,7 +225,7 @@ Partial Public Class frmManifestEntry
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "Courier Name: " & CourierName, FFont))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         ' CourierName may be Nothing. It is checked as an empty string, while the concatenation
         ' above prints just the label.
         If clsReport.HasArabicCharacters(If(CourierName, "")) Then
@@ -237,17 +237,17 @@ Partial Public Class frmManifestEntry
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "Pkgs: " & txtPackages.Text, FFont))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "Pcs: " & txtPieces.Text, FFont))
-        cell.HorizontalAlignment = 1
+        cell.HorizontalAlignment = Element.ALIGN_CENTER
         cell.Padding = 5
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))
         pdfTable.AddCell(cell)
         cell = New PdfPCell(New Phrase(10, "Note : " & txtNotes.Text, FFont))
-        cell.HorizontalAlignment = 0
+        cell.HorizontalAlignment = Element.ALIGN_LEFT
         cell.Padding = 5
         cell.Colspan = 5
         cell.BackgroundColor = New BaseColor(Drawing.ColorTranslator.FromHtml("#f3f3f3"))

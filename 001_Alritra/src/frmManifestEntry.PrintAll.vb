@@ -375,7 +375,7 @@ Partial Public Class frmManifestEntry
     ''' stood before this keystroke, and are rechecked on every key.
     ''' </summary>
     Private Sub txtCustomerNo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCustomerNo.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             txtPackagesCount.Focus()
         End If
 

@@ -28,7 +28,6 @@ Partial Public Class frmManifestEntry
             If Not Directory.Exists("C:/Labels/") Then
                 Directory.CreateDirectory("C:/Labels/")
             End If
-            Dim LabelID As Integer = ID
             Dim PiecesText As String = "طرد:"
 
             Dim detailsJson As String = web.GetManifestDetails_By_ID_ForPrint(UserName, Password, ID)
@@ -352,8 +351,7 @@ Partial Public Class frmManifestEntry
         End If
         Dim imagePath As String = "C:/Barcodes/barcode_" & barcodeValue & ".jpg"
         Dim barcodeImage As System.Drawing.Image = Zen.Barcode.BarcodeDrawFactory.GetSymbology(Zen.Barcode.BarcodeSymbology.Code128).Draw(CStr(barcodeValue), 35)
-        Dim imageType As System.Drawing.Imaging.ImageFormat = System.Drawing.Imaging.ImageFormat.Jpeg
-        barcodeImage.Save(imagePath, imageType)
+        barcodeImage.Save(imagePath, System.Drawing.Imaging.ImageFormat.Jpeg)
         barcodeImage.Dispose()
         Return imagePath
     End Function

@@ -131,7 +131,7 @@ Partial Public Class frmManifestEntry
             ' One label page per piece plus ExtraBarcode further copies. The table filled here is
             ' either the one created before the loop or the fresh one created at the end of the
             ' previous pass.
-            For piece = 1 To CInt(obj.Pieces.ToString()) + ExtraBarcode
+            For piece = 1 To CInt(obj.Pieces) + ExtraBarcode
                 ' The left header cell has a fixed width of 50. The client name in the right cell
                 ' is right-to-left and takes the remaining width, because the table autofits to
                 ' column widths.
@@ -174,8 +174,8 @@ Partial Public Class frmManifestEntry
                 ' Pieces is the count printed before the slash, and this index is capped at it, so
                 ' extra labels repeat the last number. With Pieces = 3 and ExtraBarcode = 2 the
                 ' five labels read 3/1, 3/2, 3/3, 3/3, 3/3.
-                If piece >= CInt(obj.Pieces.ToString()) Then
-                    PiecesNum = CInt(obj.Pieces.ToString())
+                If piece >= CInt(obj.Pieces) Then
+                    PiecesNum = CInt(obj.Pieces)
                 Else
                     PiecesNum = piece
                 End If
@@ -253,7 +253,7 @@ Partial Public Class frmManifestEntry
                 ' This keeps the document from ending on an empty page. The row count here must
                 ' match the RouteAppear check at the top so that rows 6 and 7 exist when they are
                 ' filled.
-                If piece < CInt(obj.Pieces.ToString()) + ExtraBarcode Then
+                If piece < CInt(obj.Pieces) + ExtraBarcode Then
                     ' Inserting a paragraph with a page break before it, then removing that
                     ' paragraph, leaves only the break. The next table then starts at the top of a
                     ' new page with no empty line above it.
@@ -276,7 +276,7 @@ Partial Public Class frmManifestEntry
                 DocumentX.InsertSectionPageBreak(False)
                 ' Each controlled label gets its own new table. The section break is added only
                 ' between labels, not after the last one, so no empty section follows.
-                For piece = 1 To CInt(obj.Pieces.ToString())
+                For piece = 1 To CInt(obj.Pieces)
                     Dim tControl As Table
                     If RouteAppear Then
                         tControl = DocumentX.InsertTable(8, 2)
@@ -352,7 +352,7 @@ Partial Public Class frmManifestEntry
                     tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     tControl.Rows(5).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
-                    If piece <> CInt(obj.Pieces.ToString()) Then DocumentX.InsertSectionPageBreak(False)
+                    If piece <> CInt(obj.Pieces) Then DocumentX.InsertSectionPageBreak(False)
                 Next
             End If
 
@@ -364,7 +364,7 @@ Partial Public Class frmManifestEntry
 
                 t = DocumentX.InsertTable(5, 2)
 
-                For piece = 1 To CInt(obj.Pieces.ToString()) + ExtraBarcode
+                For piece = 1 To CInt(obj.Pieces) + ExtraBarcode
                     t.Rows(0).Cells(0).Paragraphs(0).Append("ZENVAREL").Color(System.Drawing.ColorTranslator.FromHtml("#000")).Font("Arial").FontSize(11).Alignment = Alignment.center
                     t.Rows(0).Cells(0).VerticalAlignment = VerticalAlignment.Bottom
                     t.Rows(0).Cells(0).Paragraphs(0).Alignment = Alignment.center
@@ -430,7 +430,7 @@ Partial Public Class frmManifestEntry
 
                     ' As with the normal labels, the break and the next table are added only when
                     ' another return label follows.
-                    If piece < CInt(obj.Pieces.ToString()) + ExtraBarcode Then
+                    If piece < CInt(obj.Pieces) + ExtraBarcode Then
                         DocumentX.InsertParagraph().InsertPageBreakBeforeSelf()
                         DocumentX.Paragraphs.Last.Remove(False)
                         t = DocumentX.InsertTable(5, 2)

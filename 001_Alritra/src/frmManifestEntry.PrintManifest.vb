@@ -630,7 +630,7 @@ Partial Public Class frmManifestEntry
             tbl.AddCell(Cell)
 
 
-            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo.ToString, bfArabic))
+            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo, bfArabic))
             Cell.VerticalAlignment = Element.ALIGN_CENTER
             Cell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             Cell.Padding = 5
@@ -651,7 +651,7 @@ Partial Public Class frmManifestEntry
             tbl.AddCell(Cell)
 
 
-            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo2.ToString, bfArabic))
+            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo2, bfArabic))
             Cell.VerticalAlignment = Element.ALIGN_CENTER
             Cell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             Cell.Padding = 5
@@ -664,7 +664,7 @@ Partial Public Class frmManifestEntry
             tbl.AddCell(Cell)
 
 
-            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo3.ToString, bfArabic))
+            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo3, bfArabic))
             Cell.VerticalAlignment = Element.ALIGN_CENTER
             Cell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             Cell.Padding = 5
@@ -677,7 +677,7 @@ Partial Public Class frmManifestEntry
             tbl.AddCell(Cell)
 
 
-            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo4.ToString, bfArabic))
+            Cell = New PdfPCell(New Phrase(10.0F, InvoiceNo4, bfArabic))
             Cell.VerticalAlignment = Element.ALIGN_CENTER
             Cell.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             Cell.Padding = 5
