@@ -250,7 +250,6 @@ Partial Public Class frmEntry
         ' continues.
         Try
 
-            '' /////// GET CUSTOMERS
             Dim strCustomersJobject As String = web.getCustomers(UserName, Password, "%")
             Dim jobject As JObject = JObject.Parse(strCustomersJobject)
             jsonCustomersArray = DirectCast(jobject("Customers"), JArray)
@@ -337,7 +336,6 @@ Partial Public Class frmEntry
             Exit Sub
         End If
 
-        '///////////////////////// EXPORT FIRST TO EXCEL
         Try
             Dim ExcelApp As New Microsoft.Office.Interop.Excel.Application
             Dim ExcelWkBk As Microsoft.Office.Interop.Excel.Workbook
@@ -387,7 +385,6 @@ Partial Public Class frmEntry
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
-        '///////////////////////// 
 
         Dim Barcode As String = ""
 

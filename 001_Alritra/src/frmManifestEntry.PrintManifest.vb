@@ -240,9 +240,6 @@ Partial Public Class frmManifestEntry
     ''' list gives False.
     ''' </summary>
     Private Function CheckExtraInvoicesExists(ByVal MainjsonObject As JObject) As Boolean
-        '//****************************************************
-        '   1- CHECK ALL MANIFEST ROWS TO CHECK ANY EXTRA INVOICES EXISTS OR NOT
-        '//****************************************************
 
         Dim jObjectArray = MainjsonObject("ManifestDetailsList")
 
@@ -380,9 +377,6 @@ Partial Public Class frmManifestEntry
     End Sub
 
     Public Function getContentsGridViewHorizontalPage(ByVal MainjsonObject As JObject) As PdfPTable
-        '******************************************
-        '   1- CREATE STYLES
-        '******************************************
 
         'Add font for unicode arabic
         Dim folder_path As String = Path.GetDirectoryName(Application.ExecutablePath)
@@ -396,9 +390,6 @@ Partial Public Class frmManifestEntry
         ' count numbers the rows from 1 in the # column.
         Dim count = 1
 
-        '******************************************
-        '   2- CREATE TABLE
-        '******************************************
         Dim columnWidths(12) As Single
         ' The array bound of 12 gives 13 entries, one per column. Widths are relative and sum to
         ' 107, so the customer-name column gets 15/107, about 14% of the page width.
@@ -427,9 +418,6 @@ Partial Public Class frmManifestEntry
 
 
 
-        '******************************************
-        '   3- CREATE HEADER
-        '******************************************
         Dim Cell As PdfPCell = New PdfPCell(New Phrase(10.0F, "#", bfArabic))
         Cell.VerticalAlignment = Element.ALIGN_CENTER
         Cell.BackgroundColor = New BaseColor(System.Drawing.ColorTranslator.FromHtml("#f3f3f3"))
@@ -543,9 +531,6 @@ Partial Public Class frmManifestEntry
         Cell.RunDirection = PdfWriter.RUN_DIRECTION_RTL
         tbl.AddCell(Cell)
 
-        '******************************************
-        '   4- CREATE ROWS
-        '******************************************
 
         Dim jObjectArray = MainjsonObject("ManifestDetailsList")
 
@@ -602,7 +587,6 @@ Partial Public Class frmManifestEntry
                 InvoiceNo4 = ""
             End If
 
-            '*****************************************************
 
             Cell = New PdfPCell(New Phrase(10.0F, count.ToString, bfArabic))
             Cell.VerticalAlignment = Element.ALIGN_CENTER
