@@ -41,9 +41,9 @@ Partial Public Class frmEntry
 
             ' The random suffix gives each run its own file. The same path is rebuilt for printing
             ' at the end, so both expressions must stay identical.
-            Dim d As String = RandomNumber(9999999).ToString
+            Dim RandomNo As String = RandomNumber(9999999).ToString
             Dim doc As Xceed.Document.NET.Document
-            doc = DocX.Create("C:/Labels/Label_" & d & ".doc")
+            doc = DocX.Create("C:/Labels/Label_" & RandomNo & ".doc")
 
             Dim iCount As Integer = 1
             ' Rows are cast to InvoicesRow, so pubDt must hold rows of the Invoices table.
@@ -496,7 +496,7 @@ Partial Public Class frmEntry
             ' A printing failure is swallowed, and the saved file remains under C:/Labels.
             Try
 
-                PrintWordDocument("C:/Labels/Label_" & d & ".doc")
+                PrintWordDocument("C:/Labels/Label_" & RandomNo & ".doc")
 
             Catch ex As Exception
 

@@ -83,11 +83,11 @@ Partial Public Class frmEntry
         Dim barc As String = newInv.Barcode
         ' The random suffix makes repeated prints of one barcode get different file names, unless
         ' the number repeats.
-        Dim r As String = RandomNumber(9999999).ToString
+        Dim RandomNo As String = RandomNumber(9999999).ToString
 
         ' The document is created on this path, and the same path is rebuilt below for the delete
         ' and print steps. All of these must stay in step.
-        Dim doc As Xceed.Document.NET.Document = Xceed.Words.NET.DocX.Create("C:/Labels/" & "Label_" & barc & r & ".doc", Xceed.Document.NET.DocumentTypes.Document)
+        Dim doc As Xceed.Document.NET.Document = Xceed.Words.NET.DocX.Create("C:/Labels/" & "Label_" & barc & RandomNo & ".doc", Xceed.Document.NET.DocumentTypes.Document)
         doc.PageLayout.Orientation = Xceed.Document.NET.Orientation.Portrait
 
 
@@ -474,8 +474,8 @@ Partial Public Class frmEntry
         Try
             ' An existing file on this exact path is removed first. Errors here are ignored, so
             ' printing still goes on.
-            If File.Exists("C:/Labels/" & "Label_" & barc & r & ".doc") Then
-                File.Delete("C:/Labels/" & "Label_" & barc & r & ".doc")
+            If File.Exists("C:/Labels/" & "Label_" & barc & RandomNo & ".doc") Then
+                File.Delete("C:/Labels/" & "Label_" & barc & RandomNo & ".doc")
             End If
         Catch ex1 As Exception
         End Try
@@ -484,7 +484,7 @@ Partial Public Class frmEntry
         Catch ex2 As Exception
         End Try
         ' The file printed is the one on the path given to DocX.Create above.
-        PrintWordDocument("C:/Labels/" & "Label_" & barc & r & ".doc")
+        PrintWordDocument("C:/Labels/" & "Label_" & barc & RandomNo & ".doc")
 
     End Sub
 

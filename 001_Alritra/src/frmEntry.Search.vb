@@ -150,12 +150,12 @@ Partial Public Class frmEntry
         If e.ColumnIndex = 11 And e.RowIndex > -1 Then 'delete
             If MessageBox.Show("هل انت متأكد من حذف فاتورة رقم   " + dgvData.Rows(e.RowIndex).Cells(2).Value.ToString(), "تنبيه", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
                 Dim ta As New DAL2TableAdapters.InvoicesTableAdapter()
-                Dim newRow As DAL2.InvoicesRow
+                Dim selectedRow As DAL2.InvoicesRow
                 For Each row As DAL2.InvoicesRow In pubDt.Rows
                     ' The grid row is mapped back to its pubDt row by barcode, and the first match
                     ' wins.
                     If row.Barcode = dgvData.Rows(dgvData.CurrentRow.Index).Cells(5).Value Then
-                        newRow = row
+                        selectedRow = row
 
                         Exit For
                     End If
@@ -163,8 +163,8 @@ Partial Public Class frmEntry
                 ' The row leaves pubDt only after Update_ClientID_InvoiceNo returns, because a
                 ' throw skips the Remove.
                 Try
-                    ta.Update_ClientID_InvoiceNo(0, newRow.InvoiceNo)
-                    pubDt.Rows.Remove(newRow)
+                    ta.Update_ClientID_InvoiceNo(0, selectedRow.InvoiceNo)
+                    pubDt.Rows.Remove(selectedRow)
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 End Try
@@ -184,56 +184,56 @@ Partial Public Class frmEntry
             Dim thread As New Threading.Thread(Sub() PrintBarcode(invoiceID))
             thread.Start()
         ElseIf e.ColumnIndex = 10 And e.RowIndex > -1 Then 'edit
-            Dim newRow As DAL2.InvoicesRow
+            Dim selectedRow As DAL2.InvoicesRow
             For Each row As DAL2.InvoicesRow In pubDt.Rows
                 If row.Barcode = dgvData.Rows(dgvData.CurrentRow.Index).Cells(5).Value Then
-                    newRow = row
+                    selectedRow = row
 
                     Exit For
                 End If
             Next
             ' Each flag below is set both ways, so values from the previously edited row don't
             ' carry over.
-            txtCustomerNo.Text = newRow.CustomerID
-            txtNotes.Text = newRow.Notes
-            txtInvoiceNo.Text = newRow.InvoiceNo
-            txtInvoiceDate.Text = newRow.InvoiceDate.ToString("dd/MM/yyyy")
-            txtInvoiceTotal.Text = newRow.InvoiceTotal
-            txtPieces.Text = newRow.Pieces
-            txtCustomerName.Text = newRow.CustomerName
+            txtCustomerNo.Text = selectedRow.CustomerID
+            txtNotes.Text = selectedRow.Notes
+            txtInvoiceNo.Text = selectedRow.InvoiceNo
+            txtInvoiceDate.Text = selectedRow.InvoiceDate.ToString("dd/MM/yyyy")
+            txtInvoiceTotal.Text = selectedRow.InvoiceTotal
+            txtPieces.Text = selectedRow.Pieces
+            txtCustomerName.Text = selectedRow.CustomerName
             ' This is cleared first and set again only when SubCustomer has non-blank text.
             cbIgnoreCustomerName.Checked = False
-            If (newRow.Cash) Then
+            If (selectedRow.Cash) Then
                 cbCash.Checked = True
-                txtCashAmount.Text = newRow.CashVal
+                txtCashAmount.Text = selectedRow.CashVal
             Else
                 cbCash.Checked = False
             End If
-            If (newRow.Cheque) Then
+            If (selectedRow.Cheque) Then
                 cbCheque.Checked = True
-                txtChequeAmount.Text = newRow.ChequeVAl
-                dtpChequeDate.Value = newRow.ChequeDate
+                txtChequeAmount.Text = selectedRow.ChequeVAl
+                dtpChequeDate.Value = selectedRow.ChequeDate
             Else
                 cbCheque.Checked = False
             End If
-            If (newRow.Collecting) Then
+            If (selectedRow.Collecting) Then
                 cbCollecting.Checked = True
-                txtCollectingAmount.Text = newRow.CollectingVal
+                txtCollectingAmount.Text = selectedRow.CollectingVal
             Else
                 cbCollecting.Checked = False
             End If
 
-            cbReceipt.Checked = newRow.Receipt
-            cbRefrigerant.Checked = newRow.Refrigerant
-            cbOnline.Checked = newRow.Online
-            cbStamp.Checked = newRow.Stamp
-            cbStand.Checked = newRow.Stand
+            cbReceipt.Checked = selectedRow.Receipt
+            cbRefrigerant.Checked = selectedRow.Refrigerant
+            cbOnline.Checked = selectedRow.Online
+            cbStamp.Checked = selectedRow.Stamp
+            cbStand.Checked = selectedRow.Stand
             ' The barcode is kept here so the later update can find the row being edited.
-            hfBarcode.Text = newRow.Barcode
-            If AutoGenerateBarcode = False Then txtBarcode.Text = newRow.Barcode
+            hfBarcode.Text = selectedRow.Barcode
+            If AutoGenerateBarcode = False Then txtBarcode.Text = selectedRow.Barcode
 
-            If newRow.SubCustomer.Trim.Length > 0 Then
-                txtCustomerName2.Text = newRow.SubCustomer
+            If selectedRow.SubCustomer.Trim.Length > 0 Then
+                txtCustomerName2.Text = selectedRow.SubCustomer
                 cbIgnoreCustomerName.Checked = True
             End If
 

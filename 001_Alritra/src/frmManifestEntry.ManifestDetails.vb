@@ -213,7 +213,7 @@ Partial Public Class frmManifestEntry
         ' Property types are fixed by these initial values, so CustomerID is a String and the
         ' later assignment of 1 is stored as "1". The strings are copied here, which keeps this
         ' object intact when the fields are cleared below.
-        Dim obl = New With {
+        Dim manifestDetail = New With {
             .ManifestID = pubManifestID,
             .Barcode = txtBarcode.Text,
             .CustomerID = txtCustomerNo.Text,
@@ -252,33 +252,33 @@ Partial Public Class frmManifestEntry
         ' Otherwise the local customer number and name go in the client fields and CustomerID is
         ' sent as 1.
         If CustomerWsUse Then
-            obl.CustomerNameInClient = txtCustomerAliasName.Text
+            manifestDetail.CustomerNameInClient = txtCustomerAliasName.Text
         Else
-            obl.CustomerNameInClient = txtCustomerName.Text
-            obl.CustomerIDInClient = txtCustomerNo.Text
-            obl.CustomerID = 1
+            manifestDetail.CustomerNameInClient = txtCustomerName.Text
+            manifestDetail.CustomerIDInClient = txtCustomerNo.Text
+            manifestDetail.CustomerID = 1
         End If
 
         If cbSubCustomerName.Checked Then
-            obl.SubCustomerName = txtSubCustomerName.Text
+            manifestDetail.SubCustomerName = txtSubCustomerName.Text
         End If
 
         ' The line is added to the local list before the service call. If that call fails or the
         ' service refuses the line, it is taken out of the list again, so it can be added again.
-        OfflineManifestDetailsList.Add(obl)
+        OfflineManifestDetailsList.Add(manifestDetail)
 
         Try
 
-            json = web.Add_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = obl}))
+            json = web.Add_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = manifestDetail}))
         Catch ex As Exception
-            OfflineManifestDetailsList.Remove(obl)
+            OfflineManifestDetailsList.Remove(manifestDetail)
             MessageBox.Show(" حدث خطا في AddNewManifest 2 ")
             MessageBox.Show(ex.Message)
             Return
         End Try
         Dim addmanifestobj As JObject = JObject.Parse(json)
         If Not CBool(addmanifestobj("Result")("IsDone")) Then
-            OfflineManifestDetailsList.Remove(obl)
+            OfflineManifestDetailsList.Remove(manifestDetail)
             MessageBox.Show(addmanifestobj("Result")("Msg").ToString())
             Return
         End If
@@ -288,7 +288,7 @@ Partial Public Class frmManifestEntry
             ' Printing runs on its own thread, so the form resets and requests the next barcode
             ' without waiting for the printer.
             Dim objThread As New Thread(Sub()
-                                            PrintBarcodeOffline(obl.Barcode)
+                                            PrintBarcodeOffline(manifestDetail.Barcode)
                                         End Sub)
 
             objThread.Start()
@@ -398,9 +398,9 @@ Partial Public Class frmManifestEntry
             MessageBox.Show("لا يمكن تخزين باركود بقيمة -1")
             Return
         End If
-        Dim obl = New With {.ID = pubManifestID, .Packages = CInt(txtPackages.Text), .Pieces = CInt(txtPieces.Text), .Notes = txtNotes.Text}
+        Dim manifest = New With {.ID = pubManifestID, .Packages = CInt(txtPackages.Text), .Pieces = CInt(txtPieces.Text), .Notes = txtNotes.Text}
         Dim serializer = New JavaScriptSerializer()
-        Dim json = web.Update_Manifest(UserName, Password, serializer.Serialize(New With {.Manifest = obl}))
+        Dim json = web.Update_Manifest(UserName, Password, serializer.Serialize(New With {.Manifest = manifest}))
         Dim addmanifestobj As JObject = JObject.Parse(json)
 
         MessageBox.Show(addmanifestobj("Result")("Msg").ToString(), "تنبيه", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -616,7 +616,7 @@ Partial Public Class frmManifestEntry
                     Return
                 End If
             End If
-            Dim obl = New With {
+            Dim manifestDetail = New With {
                 .ID = CInt(lblManifestDetailsID.Text),
                 .Barcode = txtBarcode.Text,
                 .CustomerID = txtCustomerNo.Text,
@@ -651,15 +651,15 @@ Partial Public Class frmManifestEntry
                 .SubCustomerName = "",
                 .CustomerIDInClient = ""}
             If CustomerWsUse Then
-                obl.CustomerNameInClient = txtCustomerAliasName.Text
+                manifestDetail.CustomerNameInClient = txtCustomerAliasName.Text
             Else
-                obl.CustomerNameInClient = txtCustomerName.Text
-                obl.CustomerIDInClient = txtCustomerNo.Text
-                obl.CustomerID = 1
+                manifestDetail.CustomerNameInClient = txtCustomerName.Text
+                manifestDetail.CustomerIDInClient = txtCustomerNo.Text
+                manifestDetail.CustomerID = 1
             End If
 
             If cbSubCustomerName.Checked Then
-                obl.SubCustomerName = txtSubCustomerName.Text
+                manifestDetail.SubCustomerName = txtSubCustomerName.Text
 
             End If
 
@@ -667,7 +667,7 @@ Partial Public Class frmManifestEntry
             Dim json As String
 
             Try
-                json = web.Update_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = obl}))
+                json = web.Update_ManifestDetails(UserName, Password, serializer.Serialize(New With {.ManifestDetails = manifestDetail}))
             Catch ex As Exception
                 MessageBox.Show("حدث خطا في التعديل Update_ManifestDetails")
                 MessageBox.Show(ex.Message)
@@ -682,19 +682,19 @@ Partial Public Class frmManifestEntry
 
             ' The local copy is replaced by barcode, so the duplicate checks when adding see the
             ' updated values.
-            Dim obldetailstoremove
+            Dim detailToRemove
 
             For Each obj In OfflineManifestDetailsList
 
-                If obj.Barcode = obl.Barcode Then obldetailstoremove = obj
+                If obj.Barcode = manifestDetail.Barcode Then detailToRemove = obj
 
             Next
-            OfflineManifestDetailsList.Remove(obldetailstoremove)
-            OfflineManifestDetailsList.Add(obl)
+            OfflineManifestDetailsList.Remove(detailToRemove)
+            OfflineManifestDetailsList.Add(manifestDetail)
             ' After an update the line is reprinted by its detail ID, whatever AutoPrintBarcode is
-            ' set to. The ID comes from obl, read on this thread, not from the label.
+            ' set to. The ID comes from manifestDetail, read on this thread, not from the label.
             Dim objThread As New Thread(Sub()
-                                            PrintBarcode(obl.ID)
+                                            PrintBarcode(manifestDetail.ID)
                                         End Sub)
             objThread.Start()
             btnAddManifestDetails.Visible = False

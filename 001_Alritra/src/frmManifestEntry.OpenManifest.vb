@@ -91,11 +91,11 @@ Partial Public Class frmManifestEntry
 
         ' Only the second to fourth invoice numbers are blanked when "0", so those grid cells show
         ' empty; the first invoice number is shown as sent.
-        For Each jTokn As JObject In DetailsArray
+        For Each detail As JObject In DetailsArray
 
-            If jTokn("InvoiceNo2").ToString = "0" Then jTokn("InvoiceNo2") = Nothing
-            If jTokn("InvoiceNo3").ToString = "0" Then jTokn("InvoiceNo3") = Nothing
-            If jTokn("InvoiceNo4").ToString = "0" Then jTokn("InvoiceNo4") = Nothing
+            If detail("InvoiceNo2").ToString = "0" Then detail("InvoiceNo2") = Nothing
+            If detail("InvoiceNo3").ToString = "0" Then detail("InvoiceNo3") = Nothing
+            If detail("InvoiceNo4").ToString = "0" Then detail("InvoiceNo4") = Nothing
 
 
         Next

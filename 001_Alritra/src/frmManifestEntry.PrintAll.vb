@@ -206,13 +206,13 @@ Partial Public Class frmManifestEntry
                 t.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, New Border(BorderStyle.Tcbs_single, BorderSize.five, 1, Color.Black))
 
                 ' The barcode image is added again for every label from the same file path.
-                Dim LiImage = document.AddImage(imagePath)
-                Dim Picture = LiImage.CreatePicture
-                Picture.Width = 110
-                Picture.Height = 15
+                Dim img = document.AddImage(imagePath)
+                Dim pic = img.CreatePicture
+                pic.Width = 110
+                pic.Height = 15
                 t.Rows(3).MergeCells(0, 1)
                 t.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(Picture).Alignment = Alignment.center
+                t.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
                 t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
                 t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
                 t.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
@@ -325,13 +325,13 @@ Partial Public Class frmManifestEntry
                     t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Left, border)
                     t2.Rows(2).Cells(0).SetBorder(TableCellBorderType.Top, border)
 
-                    Dim LiImage = document.AddImage(imagePath)
-                    Dim Picture = LiImage.CreatePicture
-                    Picture.Width = 110
-                    Picture.Height = 15
+                    Dim img = document.AddImage(imagePath)
+                    Dim pic = img.CreatePicture
+                    pic.Width = 110
+                    pic.Height = 15
                     t2.Rows(3).MergeCells(0, 1)
                     t2.Rows(3).Cells(0).Paragraphs.Last.Remove(False)
-                    t2.Rows(3).Cells(0).Paragraphs(0).AppendPicture(Picture).Alignment = Alignment.center
+                    t2.Rows(3).Cells(0).Paragraphs(0).AppendPicture(pic).Alignment = Alignment.center
                     t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Right, border)
                     t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Bottom, border)
                     t2.Rows(3).Cells(0).SetBorder(TableCellBorderType.Left, border)
