@@ -59,15 +59,15 @@ Partial Public Class frmEntry
         If String.IsNullOrEmpty(txtInvoiceTotal2.Text) Then txtInvoiceTotal2.Text = "0"
         If String.IsNullOrEmpty(txtInvoiceTotal3.Text) Then txtInvoiceTotal3.Text = "0"
         If String.IsNullOrEmpty(txtInvoiceTotal4.Text) Then txtInvoiceTotal4.Text = "0"
-        Dim doupdate As Boolean = False
+        Dim exists As Boolean = False
         ' The typed text is compared with the integer InvoiceNo of every row already in the list.
         ' Any match blocks the add.
         For Each R As DAL2.InvoicesRow In pubDt.Rows
             If txtInvoiceNo.Text = R.InvoiceNo Then
-                doupdate = True
+                exists = True
             End If
         Next
-        If doupdate = True Then
+        If exists = True Then
             MessageBox.Show("تم اضافة هذه الفاتورة مسبقاً")
             Exit Sub
         End If
@@ -183,7 +183,7 @@ Partial Public Class frmEntry
         dtCheck = (New DAL2TableAdapters.InvoicesTableAdapter).GetDataBy_InvoiceNo(curRow.InvoiceNo)
         ' This is the serial that fill_Barcodes_Sno just wrote into column 1 of the last grid row.
         ' It is only the new entry's serial because fil_invoices runs after Rows.Add.
-        Dim ss As Integer = CInt(dgvData.Rows(dgvData.Rows.Count - 1).Cells(1).Value)
+        Dim serialNo As Integer = CInt(dgvData.Rows(dgvData.Rows.Count - 1).Cells(1).Value)
         If curRow.Cheque Then
             If dtCheck.Rows.Count > 0 Then
                 ' Update_By_InvoiceNo passes curRow.EntryDate. Insert passes Now instead.
@@ -191,14 +191,14 @@ Partial Public Class frmEntry
                                        curRow.ChequeVAl, curRow.ChequeDate, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                                        curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, curRow.EntryDate,
                                        curRow.IsControled, curRow.Stamp, curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2,
-                                       curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
+                                       curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, serialNo, curRow.InvoiceNo)
 
             Else
                 ta.Insert(curRow.InvoiceNo, curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
                           curRow.ChequeVAl, curRow.ChequeDate, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                           curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, Now, curRow.IsControled,
                           curRow.Stamp, curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2,
-                          curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, UserName, txtCustomerName2.Text, ss)
+                          curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, UserName, txtCustomerName2.Text, serialNo)
             End If
         Else
             If dtCheck.Rows.Count > 0 Then
@@ -208,14 +208,14 @@ Partial Public Class frmEntry
                                        curRow.ChequeVAl, Nothing, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                                        curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, curRow.EntryDate, curRow.IsControled, curRow.Stamp,
                                        curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2, curRow.InvoiceNo3, curRow.InvoiceTotal3,
-                                       curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, ss, curRow.InvoiceNo)
+                                       curRow.InvoiceNo4, curRow.InvoiceTotal4, UserName, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, curRow.SubCustomer, serialNo, curRow.InvoiceNo)
 
             Else
                 ta.Insert(curRow.InvoiceNo, curRow.CustomerName, curRow.CustomerID, curRow.InvoiceDate, curRow.Cash, curRow.CashVal, curRow.Cheque,
                           curRow.ChequeVAl, Nothing, curRow.InvoiceTotal, curRow.Collecting, curRow.CollectingVal, curRow.Pieces,
                           curRow.Barcode, curRow.Stand, curRow.Receipt, curRow.Refrigerant, curRow.IsExported, Now, curRow.IsControled,
                           curRow.Stamp, curRow.Online, curRow.Notes, curRow.InvoiceNo2, curRow.InvoiceTotal2,
-                          curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, UserName, txtCustomerName2.Text, ss)
+                          curRow.InvoiceNo3, curRow.InvoiceTotal3, curRow.InvoiceNo4, curRow.InvoiceTotal4, curRow.IsFragile, curRow.IsExtraWeight, curRow.ExtraWeight, curRow.IsRefund, UserName, txtCustomerName2.Text, serialNo)
             End If
         End If
 
@@ -339,9 +339,9 @@ Partial Public Class frmEntry
 
         Dim failresult As Long = 0
 
-        Dim dtUserBracode As DAL2.BarcodesDataTable
-        dtUserBracode = (New DAL2TableAdapters.BarcodesTableAdapter).GetDataBy_UserID(UserName)
-        If dtUserBracode.Rows.Count = 0 Then
+        Dim dtUserBarcode As DAL2.BarcodesDataTable
+        dtUserBarcode = (New DAL2TableAdapters.BarcodesTableAdapter).GetDataBy_UserID(UserName)
+        If dtUserBarcode.Rows.Count = 0 Then
             MessageBox.Show("يجب اضافة باركود من شاشة ادارة الباركود")
             Return failresult
         End If
