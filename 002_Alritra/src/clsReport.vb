@@ -219,9 +219,8 @@ Public Class clsReport
 
             ' IDENTITY_H with embedding lets any glyph in the font, Arabic included, be written.
             Dim bf As BaseFont = BaseFont.CreateFont(appStartPath + "/Font/TAHOMA.TTF", BaseFont.IDENTITY_H, True)
-            Dim font8 As Font = New Font(bf, 13, Font.NORMAL, BaseColor.BLACK)
+            Dim headerFont As Font = New Font(bf, 13, Font.NORMAL, BaseColor.BLACK)
 
-            Dim tabletop = document.TopMargin
             Dim pageSize As Rectangle = document.PageSize
 
             ' The header is the page width minus 10, e.g. 585pt on A4. It is written from x = 0,
@@ -232,9 +231,9 @@ Public Class clsReport
 
             'ZENVAREL Logo
             Dim logoPath As String = appStartPath + "/Images/ZENVARELLogo.png"
-            Dim logo1 As Image = Image.GetInstance(logoPath)
-            logo1.Alignment = Element.ALIGN_LEFT
-            logo1.ScaleAbsolute(110.322, 47.0967)
+            Dim logo As Image = Image.GetInstance(logoPath)
+            logo.Alignment = Element.ALIGN_LEFT
+            logo.ScaleAbsolute(110.322, 47.0967)
 
             ' Page x of y at the foot of the page: y is the template that OnCloseDocument fills
             ' with the total once it is known.
@@ -246,31 +245,32 @@ Public Class clsReport
             cb.AddTemplate(template, pageSize.Width / 2 - 17, 10)
 
             'Add the Header text
-            Dim masterHeaderText As New PdfPCell(New Paragraph(New iTextSharp.text.Phrase(10, CStr(IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]")), font8)))
-            masterHeaderText.Border = 0
+            Dim masterHeaderText As New PdfPCell(New Paragraph(New iTextSharp.text.Phrase(10, CStr(IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]")), headerFont)))
+            masterHeaderText.Border = Rectangle.NO_BORDER
             masterHeaderText.Colspan = 3
             masterHeaderText.Padding = 10
-            ' Set after Border = 0 on purpose: in iText a positive side width turns that side back
-            ' on, which leaves only a 0.5pt bottom rule. Reversing the two lines loses the rule.
+            ' Set after Border = NO_BORDER on purpose: in iText a positive side width turns that
+            ' side back on, which leaves only a 0.5pt bottom rule. Reversing the two lines loses the
+            ' rule.
             masterHeaderText.BorderWidthBottom = 0.5
             masterHeaderText.HorizontalAlignment = Element.ALIGN_CENTER
             masterHeaderText.VerticalAlignment = Element.ALIGN_BOTTOM
 
             'Add the Header Logo cell
-            Dim lo As New PdfPCell(logo1, True)
-            lo.HorizontalAlignment = Element.ALIGN_LEFT
-            lo.Border = 0
-            lo.FixedHeight = 80
+            Dim logoCell As New PdfPCell(logo, True)
+            logoCell.HorizontalAlignment = Element.ALIGN_LEFT
+            logoCell.Border = Rectangle.NO_BORDER
+            logoCell.FixedHeight = 80
 
-            lo.Padding = 10
+            logoCell.Padding = 10
 
-            ' Same order as the text cell: Border = 0 first, then the bottom width brings back the
-            ' bottom rule.
-            lo.BorderWidthBottom = 0.5
-            lo.Colspan = 3
+            ' Same order as the text cell: Border = NO_BORDER first, then the bottom width brings
+            ' back the bottom rule.
+            logoCell.BorderWidthBottom = 0.5
+            logoCell.Colspan = 3
 
             'adding header into table 
-            headerTable.AddCell(lo)
+            headerTable.AddCell(logoCell)
 
             headerTable.AddCell(masterHeaderText)
 
@@ -308,7 +308,7 @@ Public Class clsReport
             ' Text begins 20 units into the 50 by 50 template, on its bottom edge.
             template.SetTextMatrix(20, 0)
             ' For example, a PageNumber of 5 at close puts "4" into the template.
-            template.ShowText("" & CStr(writer.PageNumber - 1))
+            template.ShowText(CStr(writer.PageNumber - 1))
             template.EndText()
 
         End Sub

@@ -30,10 +30,10 @@ Public Class frmBarcode
 
     Private Sub fill_CurrentBarcode()
         Try
-            Dim bcodedt = db.GetBarcodesByUserID(CInt(UserName))
-            If bcodedt.Rows.Count > 0 Then
+            Dim barcodes = db.GetBarcodesByUserID(CInt(UserName))
+            If barcodes.Rows.Count > 0 Then
                 ' Only the first row is shown if the user has several.
-                txtBarcode.Text = bcodedt.Rows(0)("CurrentBarcode").ToString()
+                txtBarcode.Text = barcodes.Rows(0)("CurrentBarcode").ToString()
             Else
                 txtBarcode.Text = ""
             End If

@@ -45,10 +45,10 @@ Public Class frmMain
             If latestVersion <> currentVersion Then
                 Dim result = MessageBox.Show("يتوفر تحديث جديد. هل تريد تنزيله؟", "تحديث جديد", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                 If result = DialogResult.Yes Then
-                    Dim updaterPathTest = Application.StartupPath & "\Update.exe"
-                    If System.IO.File.Exists(updaterPathTest) Then
+                    Dim updaterPath = Application.StartupPath & "\Update.exe"
+                    If System.IO.File.Exists(updaterPath) Then
                         Dim updateStartInfo As ProcessStartInfo = New ProcessStartInfo()
-                        updateStartInfo.FileName = updaterPathTest
+                        updateStartInfo.FileName = updaterPath
                         updateStartInfo.Verb = "runas"
 
                         Try

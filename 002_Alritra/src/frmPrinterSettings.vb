@@ -53,7 +53,7 @@ Public Class frmPrinterSettings
                 If frm.ShowDialog() = DialogResult.OK Then
                     ' Set the box before saving, because UpdatePrinters reads both names from the
                     ' text boxes.
-                    txtBarcodePrinter.Text = frm.PrinterName  ' 🔹 استخدم الخاصية مباشرة
+                    txtBarcodePrinter.Text = frm.PrinterName
                     UpdatePrinters()
                 End If
             End Using
@@ -66,7 +66,7 @@ Public Class frmPrinterSettings
         Try
             Using frm As New frmPrinters()
                 If frm.ShowDialog() = DialogResult.OK Then
-                    txtPaperPrinter.Text = frm.PrinterName  ' 🔹 استخدم الخاصية مباشرة
+                    txtPaperPrinter.Text = frm.PrinterName
                     UpdatePrinters()
                 End If
             End Using

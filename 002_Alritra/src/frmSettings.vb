@@ -7,8 +7,7 @@ Public Class frmSettings
     Private Sub fill_Settings()
         ' Only the designer columns show, bound to ID, sName and sValue.
         dgvSettings.AutoGenerateColumns = False
-        Dim tbl = db.GetAllSettingsOrdered()
-        dgvSettings.DataSource = tbl
+        dgvSettings.DataSource = db.GetAllSettingsOrdered()
     End Sub
 
     Private Sub dgvSettings_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSettings.CellContentClick
