@@ -184,7 +184,7 @@ Public Class clsReport
             ' The font is loaded from Font/TAHOMA.TTF beside the exe each time a page ends.
             ' Identity-H with embedding lets any Unicode glyph in the font render.
             Dim bf As BaseFont = BaseFont.CreateFont(fontpath + "/Font/TAHOMA.TTF", BaseFont.IDENTITY_H, True)
-            Dim fntp As Font = New Font(bf, 13, Font.NORMAL, iTextSharp.text.BaseColor.BLACK)
+            Dim headerFont As Font = New Font(bf, 13, Font.NORMAL, iTextSharp.text.BaseColor.BLACK)
             Dim rect As iTextSharp.text.Rectangle = document.PageSize
             Dim headerTable As PdfPTable = New PdfPTable(5)
             ' WriteSelectedRows needs TotalWidth to be set. Drawn from x = 0, the table stops 10pt
@@ -206,7 +206,7 @@ Public Class clsReport
             ' While ManifestNo is 0 the title cell is empty; the constructor never sets it.
             ' For example, 125 gives "Manifest No [125]".
             Dim reportTitleCell As PdfPCell = New PdfPCell(New Paragraph(New Phrase(10,
-                                                    IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]"), fntp)))
+                                                    IIf(ManifestNo = 0, "", "Manifest No [" & ManifestNo & "]"), headerFont)))
 
             reportTitleCell.Border = iTextSharp.text.Rectangle.NO_BORDER
             reportTitleCell.Colspan = 3
