@@ -15,8 +15,8 @@ Partial Public Class frmEntry
         If MsgBox("هل انت متأكد من طباعة الجميع؟", MsgBoxStyle.YesNo, "تنبيه ") = MsgBoxResult.Yes Then
             Dim PrinterSettingsTb As DAL2.PrinterSettingsDataTable
             Try
-                Dim PT As New PrinterSettingsTableAdapter
-                PrinterSettingsTb = PT.GetData
+                Dim taPrinters As New PrinterSettingsTableAdapter
+                PrinterSettingsTb = taPrinters.GetData
                 ' An empty settings table throws on index 0 and lands in the catch, so no document
                 ' is created without a printer setting. The first row's pValue is the printer that
                 ' is used.
@@ -86,14 +86,14 @@ Partial Public Class frmEntry
                     End If
 
                 End If
-                Dim TR As New CustomerRoutesTableAdapter
-                Dim SR As DAL2.CustomerRoutesDataTable = TR.GetDataBy_CustomerIDinClient(row.CustomerID)
+                Dim taRoutes As New CustomerRoutesTableAdapter
+                Dim dtRoutes As DAL2.CustomerRoutesDataTable = taRoutes.GetDataBy_CustomerIDinClient(row.CustomerID)
                 ' Only the first matching route is shown. When there is none, the default text
                 ' stays.
-                If SR.Rows.Count > 0 Then RouteTxt = "R: " & SR(0).RouteID.ToString & " " & SR(0).Name
+                If dtRoutes.Rows.Count > 0 Then RouteTxt = "R: " & dtRoutes(0).RouteID.ToString & " " & dtRoutes(0).Name
                 Try
-                    Dim C As New CustomersTableAdapter
-                    Dim dt = C.GetDataBy_ID(row.CustomerID)
+                    Dim taCustomers As New CustomersTableAdapter
+                    Dim dt = taCustomers.GetDataBy_ID(row.CustomerID)
                     If dt.Rows.Count > 0 Then
                         Address = dt(0).cAddress
                     End If
@@ -147,8 +147,8 @@ Partial Public Class frmEntry
                 Dim border As New Xceed.Document.NET.Border(BorderStyle.Tcbs_single, BorderSize.one, 1, Color.Transparent)
 
                 Try
-                    Dim C As New CustomersTableAdapter
-                    Dim dt = C.GetDataBy_ID(row.CustomerID)
+                    Dim taCustomers As New CustomersTableAdapter
+                    Dim dt = taCustomers.GetDataBy_ID(row.CustomerID)
                     If dt.Rows.Count > 0 Then
                         Address = dt(0).cAddress
                     End If

@@ -21,12 +21,12 @@ Partial Public Class frmEntry
         Dim CanPrint As Boolean = True
         Dim newInv As DAL2.InvoicesRow
         Try
-            Dim dtP As New DAL2TableAdapters.PrinterSettingsTableAdapter
-            Dim dt0 As DAL2.PrinterSettingsDataTable = dtP.GetData
+            Dim ta As New DAL2TableAdapters.PrinterSettingsTableAdapter
+            Dim dtPrinter As DAL2.PrinterSettingsDataTable = ta.GetData
             ' This runs first so a missing or unreachable printer stops everything before any file
-            ' is made. An empty settings table makes dt0(0) throw, and that lands in the same
+            ' is made. An empty settings table makes dtPrinter(0) throw, and that lands in the same
             ' catch.
-            SetDefaultPrinter(dt0(0).pValue)
+            SetDefaultPrinter(dtPrinter(0).pValue)
         Catch ex As Exception
             MessageBox.Show("تأكد من اعدادات الطابعة و اختيار طابعة متصلة بالجهاز")
             Exit Sub

@@ -13,8 +13,8 @@ Partial Public Class frmManifestEntry
     ''' </summary>
     Private Sub PrintBarcode(ID As Integer)
         Try
-            Dim dt As New DAL2TableAdapters.PrinterSettingsTableAdapter()
-            Dim dtPS As DAL2.PrinterSettingsDataTable = dt.GetData
+            Dim ta As New DAL2TableAdapters.PrinterSettingsTableAdapter()
+            Dim dtPS As DAL2.PrinterSettingsDataTable = ta.GetData
             ' Only the first printer setting row is used. An empty table throws here, and the
             ' method stops with a message before calling the web service or writing any file.
             SetDefaultPrinter(dtPS.Item(0).pValue) 'Assuming printer settings already in database
@@ -44,10 +44,10 @@ Partial Public Class frmManifestEntry
             ' blank. Both sides of And are evaluated, so a missing CustomerName throws here even
             ' when the ID is empty.
             If Not String.IsNullOrEmpty(details.Item("CustomerIDInClient")) And details.Item("CustomerName").ToString.Trim.Length = 0 Then
-                Dim dtCust As New DAL2TableAdapters.CustomersTableAdapter
-                Dim dtc As DAL2.CustomersDataTable = dtCust.GetDataBy_ID(details.Item("CustomerIDInClient"))
-                If dtc.Rows.Count > 0 Then
-                    CustomerAddress = dtc(0).cAddress
+                Dim taCustomers As New DAL2TableAdapters.CustomersTableAdapter
+                Dim dtCustomers As DAL2.CustomersDataTable = taCustomers.GetDataBy_ID(details.Item("CustomerIDInClient"))
+                If dtCustomers.Rows.Count > 0 Then
+                    CustomerAddress = dtCustomers(0).cAddress
                 End If
             End If
             ' CustomerNameInClient is used only when CustomerName is blank. The looked-up address
@@ -61,10 +61,10 @@ Partial Public Class frmManifestEntry
             ' Printed when there is no client customer ID or no route row for it.
             Dim RouteName As String = "R: غير متوفر"
             If Not String.IsNullOrEmpty(details.Item("CustomerIDInClient")) Then
-                Dim dtR As New DAL2TableAdapters.CustomerRoutesTableAdapter
-                Dim dtb As DAL2.CustomerRoutesDataTable = dtR.GetDataBy_CustomerIDinClient(details.Item("CustomerIDInClient"))
-                If dtb.Rows.Count > 0 Then
-                    RouteName = "R: " & dtb(0).RouteID.ToString & " " & dtb(0).Name
+                Dim taRoutes As New DAL2TableAdapters.CustomerRoutesTableAdapter
+                Dim dtRoutes As DAL2.CustomerRoutesDataTable = taRoutes.GetDataBy_CustomerIDinClient(details.Item("CustomerIDInClient"))
+                If dtRoutes.Rows.Count > 0 Then
+                    RouteName = "R: " & dtRoutes(0).RouteID.ToString & " " & dtRoutes(0).Name
                 End If
             End If
 
